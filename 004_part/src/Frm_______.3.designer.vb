@@ -1,0 +1,4 @@
+Partial Class Frmデータ構造比較
+    Inherits System.Windows.Forms.Form
+
+End Class
