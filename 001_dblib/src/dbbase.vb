@@ -140,6 +140,9 @@ Public Class dbbase
             C_checked = False
         End Sub
     End Structure
+    Public Enum typetype
+        バイナリデータ = 5
+    End Enum
     ''' <summary>
     ''' A column type of one database. size_spec 1 means the type is written with a size, and for
     ''' class 1 also a scale, in parentheses, while 0 means it is written bare.

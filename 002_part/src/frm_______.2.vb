@@ -3,14 +3,14 @@ Imports dblib
 Partial Public Class frmデータ構造移行
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmデータ構造移行_Load(sender As Object, e As EventArgs)
+    Private Sub frmデータ構造移行_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' frm_init must run before set_scrnitem and before Shown, because it assigns firstitem and
         ' fills both database combo boxes.
         frm_init()
         set_scrnitem()
     End Sub
 
-    Private Sub frmデータ構造移行_Shown(sender As Object, e As EventArgs)
+    Private Sub frmデータ構造移行_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         ' KeyPreview is turned on here, so the Enter-to-next-field handling only starts once the
         ' form has been shown.
         Me.KeyPreview = True
@@ -19,19 +19,24 @@ Partial Public Class frmデータ構造移行
         Me.ActiveControl = m_Scrn_status.firstitem
     End Sub
 
-    Private Sub frmデータ構造移行_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frmデータ構造移行_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         Dim sts As Boolean
         Dim nextstep As Boolean = False
+        ' The fields sit inside split containers; the innermost ActiveControl is the focused field.
+        Dim active As Control = Me.ActiveControl
+        Do While TypeOf active Is ContainerControl
+            active = DirectCast(active, ContainerControl).ActiveControl
+        Loop
         ' Enter moves to the next field, except in a multiline TextBox or a RichTextBox, where it
         ' is left to insert a line break.
         If e.KeyCode = Keys.Enter Then
-            If TypeOf Me.ActiveControl Is TextBox Then
-                If DirectCast(Me.ActiveControl, TextBox).Multiline = True Then
+            If TypeOf active Is TextBox Then
+                If DirectCast(active, TextBox).Multiline = True Then
                     nextstep = False
                 Else
                     nextstep = True
                 End If
-            ElseIf TypeOf Me.ActiveControl Is RichTextBox Then
+            ElseIf TypeOf active Is RichTextBox Then
                 nextstep = False
             Else
                 nextstep = True
@@ -42,11 +47,11 @@ Partial Public Class frmデータ構造移行
         If nextstep = True Then
             ' Moves forward through tab stops, including controls inside containers. There is no
             ' wrap, so Enter on the last field leaves focus where it is.
-            sts = SelectNextControl(Me.ActiveControl, True, True, True, False)
+            sts = SelectNextControl(active, True, True, True, False)
         End If
     End Sub
 
-    Private Sub frmデータ構造移行_Resize(sender As Object, e As EventArgs)
+    Private Sub frmデータ構造移行_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
         ' Each splitter is centred so source and target panes get equal width. The halved value is
         ' converted to an Integer with banker's rounding, e.g. width 801 and splitter 4 give 797 /
         ' 2 = 398.5, which rounds to 398.

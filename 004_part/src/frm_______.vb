@@ -15,7 +15,7 @@ Partial Public Class Frmデータ構造比較
     '***初期処理（start）***
     '''''''''''''''''''''''
     'フォームロード処理(起動時)
-    Private Sub Frmデータ構造比較_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Frmデータ構造比較_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' frm_init runs before set_scrnitem. It sets m_Scrn_status.firstitem, which the Shown
         ' handler reads to place the first focus on database_A. It also fills the combo boxes and
         ' creates the list sorters.
@@ -25,7 +25,7 @@ Partial Public Class Frmデータ構造比較
         set_scrnitem()
     End Sub
     'フォームロード処理後
-    Private Sub Frmデータ構造比較_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Frmデータ構造比較_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         'プロパティの設定でできない場合の設定
         'キープレビュー設定（false(default)だとキー操作が渡らない)
         Me.KeyPreview = True
@@ -33,22 +33,27 @@ Partial Public Class Frmデータ構造比較
         Me.ActiveControl = m_Scrn_status.firstitem
     End Sub
     'キー押下処理（Enterで次のコントロールへ移動）
-    Private Sub Frmデータ構造比較_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Frmデータ構造比較_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' This handler only sees keys meant for child controls because the Shown handler sets
         ' KeyPreview to True.
         Dim select_ret As Boolean
         Dim move_flg As Boolean = False
+        ' The fields sit inside split containers; the innermost ActiveControl is the focused field.
+        Dim active As Control = Me.ActiveControl
+        Do While TypeOf active Is ContainerControl
+            active = DirectCast(active, ContainerControl).ActiveControl
+        Loop
         ' Enter moves focus only when the active control would not use the key itself. Multiline
         ' TextBox and RichTextBox keep Enter for new lines. Single-line TextBox and all other
         ' controls move on.
         If e.KeyCode = Keys.Return Then
-            If TypeOf Me.ActiveControl Is TextBox Then
-                If CType(Me.ActiveControl, TextBox).Multiline Then
+            If TypeOf active Is TextBox Then
+                If CType(active, TextBox).Multiline Then
                     move_flg = False
                 Else
                     move_flg = True
                 End If
-            ElseIf TypeOf Me.ActiveControl Is RichTextBox Then
+            ElseIf TypeOf active Is RichTextBox Then
                 move_flg = False
             Else
                 move_flg = True
@@ -59,11 +64,11 @@ Partial Public Class Frmデータ構造比較
         If move_flg Then
             ' Arguments are forward, tab stops only, nested containers included, and no wrap. At
             ' the last tab stop, focus stays where it is.
-            select_ret = Me.SelectNextControl(Me.ActiveControl, True, True, True, False)
+            select_ret = Me.SelectNextControl(active, True, True, True, False)
         End If
     End Sub
     'リサイズ処理
-    Private Sub Frmデータ構造比較_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Frmデータ構造比較_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         'スプリットコンテナー
         SplitContainer1.SplitterDistance = CInt((SplitContainer1.Width() - SplitContainer1.SplitterWidth()) / 2)
         ' Each splitter is centered in the free width, (Width - SplitterWidth) / 2. CInt rounds a
