@@ -300,7 +300,7 @@ Public Class dbbase
         a.型 = "bigint" : a.Framework型 = "System.Int64" : a.type_class = 1 : a.size_spec = 0 : a.説明 = "符号あり整数" : a.サイズ = "64bit固定" : a.範囲 = "-9,223,372,036,854,775,808～9,223,372,036,854,775,807" : a.初期値 = "0"
         mssql_d_type.Add(a)
         a.init()
-        a.型 = "tinylint" : a.Framework型 = "System.Byte" : a.type_class = 1 : a.size_spec = 0 : a.説明 = "符号なし整数" : a.サイズ = "1Byte固定　桁数指定なし" : a.範囲 = "0 ～ 255" : a.初期値 = "0"
+        a.型 = "tinyint" : a.Framework型 = "System.Byte" : a.type_class = 1 : a.size_spec = 0 : a.説明 = "符号なし整数" : a.サイズ = "1Byte固定　桁数指定なし" : a.範囲 = "0 ～ 255" : a.初期値 = "0"
         mssql_d_type.Add(a)
         a.init()
         a.型 = "decimal" : a.Framework型 = "System.Decimal" : a.type_class = 1 : a.size_spec = 1 : a.説明 = "10進数型" : a.サイズ = "既定18桁　桁数指定あり" : a.範囲 = "-79,228,162,514,264,337,593,543,950,335～79,228,162,514,264,337,593,543,950,335" : a.初期値 = "0"
@@ -428,8 +428,8 @@ Public Class dbbase
         ret_DBd_type.init()
         If mssql_d_type.Count > 0 Then
             For i = 0 To mssql_d_type.Count - 1
-                ret_DBd_type = mssql_d_type(i)
-                If ret_DBd_type.型.ToLower = wk_dd_type.ToLower Then
+                If mssql_d_type(i).型.ToLower = wk_dd_type.ToLower Then
+                    ret_DBd_type = mssql_d_type(i)
                     Exit For
                 End If
             Next
@@ -448,8 +448,8 @@ Public Class dbbase
         ret_DBd_type.init()
         If mssql_d_type.Count > 0 Then
             For i = 0 To mssql_d_type.Count - 1
-                ret_DBd_type = mssql_d_type(i)
-                If ret_DBd_type.型.ToLower = other_DBd_type.型.ToLower And ret_DBd_type.type_class = other_DBd_type.type_class And ret_DBd_type.size_spec = other_DBd_type.size_spec Then
+                If mssql_d_type(i).型.ToLower = other_DBd_type.型.ToLower And mssql_d_type(i).type_class = other_DBd_type.type_class And mssql_d_type(i).size_spec = other_DBd_type.size_spec Then
+                    ret_DBd_type = mssql_d_type(i)
                     Exit For
                 End If
             Next
@@ -499,6 +499,9 @@ Public Class dbbase
         a.型 = "VARCHAR" : a.Framework型 = "System.String" : a.type_class = 4 : a.size_spec = 1 : a.説明 = "文字列型（最大文字数255）" : a.サイズ = "桁数指定あり" : a.範囲 = "" : a.初期値 = "''"
         msacc_d_type.Add(a)
         a.init()
+        a.型 = "NVARCHAR" : a.Framework型 = "System.String" : a.type_class = 4 : a.size_spec = 1 : a.説明 = "Unicode文字列型（最大文字数255）" : a.サイズ = "桁数指定あり" : a.範囲 = "" : a.初期値 = "''"
+        msacc_d_type.Add(a)
+        a.init()
         a.型 = "LONGCHAR" : a.Framework型 = "System.String" : a.type_class = 4 : a.size_spec = 0 : a.説明 = "文字列型" : a.サイズ = "2147483646byte" : a.範囲 = "桁数指定なし" : a.初期値 = "''"
         msacc_d_type.Add(a)
 
@@ -533,8 +536,8 @@ Public Class dbbase
         ret_DBd_type.init()
         If msacc_d_type.Count > 0 Then
             For i = 0 To msacc_d_type.Count - 1
-                ret_DBd_type = msacc_d_type(i)
-                If ret_DBd_type.型.ToLower = wk_dd_type.ToLower Then
+                If msacc_d_type(i).型.ToLower = wk_dd_type.ToLower Then
+                    ret_DBd_type = msacc_d_type(i)
                     Exit For
                 End If
             Next
@@ -548,8 +551,8 @@ Public Class dbbase
         ret_DBd_type.init()
         If msacc_d_type.Count > 0 Then
             For i = 0 To msacc_d_type.Count - 1
-                ret_DBd_type = msacc_d_type(i)
-                If ret_DBd_type.型.ToLower = other_DBd_type.型.ToLower And ret_DBd_type.type_class = other_DBd_type.type_class And ret_DBd_type.size_spec = other_DBd_type.size_spec Then
+                If msacc_d_type(i).型.ToLower = other_DBd_type.型.ToLower And msacc_d_type(i).type_class = other_DBd_type.type_class And msacc_d_type(i).size_spec = other_DBd_type.size_spec Then
+                    ret_DBd_type = msacc_d_type(i)
                     Exit For
                 End If
             Next
@@ -582,10 +585,10 @@ Public Class dbbase
         a.型 = "SMALLINT" : a.Framework型 = "System.Int16" : a.type_class = 1 : a.size_spec = 0 : a.説明 = "符号あり整数" : a.サイズ = "2Byte固定　桁数指定なし" : a.範囲 = "-32,768 ～ 32,767" : a.初期値 = "0"
         mysql_d_type.Add(a)
         a.init()
-        a.型 = "MEDIUMINT" : a.Framework型 = "System.Int32" : a.type_class = 1 : a.size_spec = 0 : a.説明 = "符号あり整数" : a.サイズ = "3byte固定　桁数指定なし" : a.範囲 = "-8,388,608 ～ 8,388,607" : a.初期値 = "0"
+        a.型 = "INT" : a.Framework型 = "System.Int32" : a.type_class = 1 : a.size_spec = 0 : a.説明 = "符号あり整数" : a.サイズ = "4byte固定　桁数指定なし" : a.範囲 = "-2,147,483,648 ～ 2,147,483,647" : a.初期値 = "0"
         mysql_d_type.Add(a)
         a.init()
-        a.型 = "INT" : a.Framework型 = "System.Int32" : a.type_class = 1 : a.size_spec = 0 : a.説明 = "符号あり整数" : a.サイズ = "4byte固定　桁数指定なし" : a.範囲 = "-2,147,483,648 ～ 2,147,483,647" : a.初期値 = "0"
+        a.型 = "MEDIUMINT" : a.Framework型 = "System.Int32" : a.type_class = 1 : a.size_spec = 0 : a.説明 = "符号あり整数" : a.サイズ = "3byte固定　桁数指定なし" : a.範囲 = "-8,388,608 ～ 8,388,607" : a.初期値 = "0"
         mysql_d_type.Add(a)
         a.型 = "BIGINT" : a.Framework型 = "System.Int64" : a.type_class = 1 : a.size_spec = 0 : a.説明 = "符号あり整数" : a.サイズ = "64bit固定" : a.範囲 = "-9,223,372,036,854,775,808～9,223,372,036,854,775,807" : a.初期値 = "0"
         mysql_d_type.Add(a)
@@ -666,8 +669,8 @@ Public Class dbbase
         ret_DBd_type.init()
         If mysql_d_type.Count > 0 Then
             For i = 0 To mysql_d_type.Count - 1
-                ret_DBd_type = mysql_d_type(i)
-                If ret_DBd_type.型.ToLower = データ型.ToLower Then
+                If mysql_d_type(i).型.ToLower = データ型.ToLower Then
+                    ret_DBd_type = mysql_d_type(i)
                     Exit For
                 End If
             Next
@@ -682,8 +685,8 @@ Public Class dbbase
         ret_DBd_type.init()
         If mysql_d_type.Count > 0 Then
             For i = 0 To mysql_d_type.Count - 1
-                ret_DBd_type = mysql_d_type(i)
-                If ret_DBd_type.型.ToLower = other_DBd_type.型.ToLower And ret_DBd_type.type_class = other_DBd_type.type_class And ret_DBd_type.size_spec = other_DBd_type.size_spec Then
+                If mysql_d_type(i).型.ToLower = other_DBd_type.型.ToLower And mysql_d_type(i).type_class = other_DBd_type.type_class And mysql_d_type(i).size_spec = other_DBd_type.size_spec Then
+                    ret_DBd_type = mysql_d_type(i)
                     Exit For
                 End If
             Next
@@ -776,8 +779,8 @@ Public Class dbbase
         ret_DBd_type.init()
         If oracl_d_type.Count > 0 Then
             For i = 0 To oracl_d_type.Count - 1
-                ret_DBd_type = oracl_d_type(i)
-                If ret_DBd_type.型.ToLower = データ型.ToLower Then
+                If oracl_d_type(i).型.ToLower = データ型.ToLower Then
+                    ret_DBd_type = oracl_d_type(i)
                     Exit For
                 End If
             Next
@@ -791,8 +794,8 @@ Public Class dbbase
         ret_DBd_type.init()
         If oracl_d_type.Count > 0 Then
             For i = 0 To oracl_d_type.Count - 1
-                ret_DBd_type = oracl_d_type(i)
-                If ret_DBd_type.型.ToLower = other_DBd_type.型.ToLower And ret_DBd_type.type_class = other_DBd_type.type_class And ret_DBd_type.size_spec = other_DBd_type.size_spec Then
+                If oracl_d_type(i).型.ToLower = other_DBd_type.型.ToLower And oracl_d_type(i).type_class = other_DBd_type.type_class And oracl_d_type(i).size_spec = other_DBd_type.size_spec Then
+                    ret_DBd_type = oracl_d_type(i)
                     Exit For
                 End If
             Next
@@ -953,8 +956,8 @@ Public Class dbbase
         ret_DBd_type.init()
         If postg_d_type.Count > 0 Then
             For i = 0 To postg_d_type.Count - 1
-                ret_DBd_type = postg_d_type(i)
-                If ret_DBd_type.型.ToLower = データ型.ToLower Then
+                If postg_d_type(i).型.ToLower = データ型.ToLower Then
+                    ret_DBd_type = postg_d_type(i)
                     Exit For
                 End If
             Next
@@ -972,8 +975,8 @@ Public Class dbbase
         ret_DBd_type.init()
         If postg_d_type.Count > 0 Then
             For i = 0 To postg_d_type.Count - 1
-                ret_DBd_type = postg_d_type(i)
-                If ret_DBd_type.型.ToLower = origin_DBd_type.型.ToLower And ret_DBd_type.type_class = origin_DBd_type.type_class And ret_DBd_type.size_spec = origin_DBd_type.size_spec Then
+                If postg_d_type(i).型.ToLower = origin_DBd_type.型.ToLower And postg_d_type(i).type_class = origin_DBd_type.type_class And postg_d_type(i).size_spec = origin_DBd_type.size_spec Then
+                    ret_DBd_type = postg_d_type(i)
                     Exit For
                 End If
             Next
