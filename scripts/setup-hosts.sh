@@ -30,6 +30,8 @@ done
 if ! mysqladmin ping >/dev/null 2>&1; then
   service mariadb start >/dev/null
 fi
+# Like SQL Server, the stand-in's server takes '' for a date (the programs write it for a NULL date)
+mysql -e "SET GLOBAL sql_mode='NO_ENGINE_SUBSTITUTION'"
 # database:login pairs; each login (password = its name) reaches only its own database, so that
 # the drivers' table lists hold that database alone, as SQL Server's do
 logins="trydb:tester trydb2:tester2 testdb1:test1 testdb2:test2"

@@ -17,4 +17,4 @@ dotnet build "$1/src" -nologo -v q >/dev/null
 dotnet build stubs/launcher -nologo -v q >/dev/null
 launcher=$PWD/stubs/launcher/bin/Debug/net48/launcher.exe
 cd "$1/src/bin/Debug/net48"
-MONO_IOMAP=all exec mono "$launcher" "$program.exe"
+MONO_IOMAP=all LANG=ja_JP.UTF-8 exec mono "$launcher" "$program.exe"

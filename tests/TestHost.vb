@@ -77,4 +77,68 @@ Public Module TestHost
         target.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(target, New Object() {args})
         Application.DoEvents()
     End Sub
+
+    ''' <summary>
+    ''' Runs action while answering each modal dialog it opens (message boxes, file dialogs) with
+    ''' the dialog's default button, as a person pressing Enter would. Returns the dialogs' count.
+    ''' </summary>
+    Public Function answer_dialogs(ByVal action As Action) As Integer
+        Dim answered As Integer = 0
+        Dim ticker As New Timer With {.Interval = 200}
+        AddHandler ticker.Tick, Sub()
+                                    Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(d) d.Modal AndAlso d.AcceptButton IsNot Nothing)
+                                    If dialog IsNot Nothing Then
+                                        answered += 1
+                                        dialog.BeginInvoke(New Action(AddressOf DirectCast(dialog.AcceptButton, Button).PerformClick))
+                                    End If
+                                End Sub
+        ticker.Start()
+        Try
+            action()
+        Finally
+            ticker.Stop()
+            ticker.Dispose()
+        End Try
+        Return answered
+    End Function
+
+    ''' <summary>
+    ''' Types text into a field and leaves it, so that its Validating handler runs.
+    ''' </summary>
+    Public Sub enter_text(ByVal box As TextBox, ByVal text As String)
+        box.Text = text
+        raise(box, "OnValidating", New ComponentModel.CancelEventArgs())
+    End Sub
+
+    ''' <summary>
+    ''' Selects the row of a table list whose TABLE_NAME column (SubItems(3)) holds name.
+    ''' </summary>
+    Public Sub select_table(ByVal list As ListView, ByVal name As String)
+        list.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(3).Text = name).Selected = True
+        Application.DoEvents()
+    End Sub
+
+    Public Function column_texts(ByVal list As ListView, ByVal column As Integer) As String()
+        Return list.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(column).Text).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Clicks a button or radio button as a person would: its tab page is brought to the front first.
+    ''' </summary>
+    Public Sub click(ByVal target As ButtonBase)
+        Dim parent As Control = target.Parent
+        Do While parent IsNot Nothing
+            If TypeOf parent Is TabPage Then
+                DirectCast(parent.Parent, TabControl).SelectedTab = DirectCast(parent, TabPage)
+                Application.DoEvents()
+            End If
+            parent = parent.Parent
+        Loop
+        If TypeOf target Is Button Then
+            DirectCast(target, Button).PerformClick()
+        Else
+            DirectCast(target, RadioButton).PerformClick()
+        End If
+        Application.DoEvents()
+    End Sub
 End Module

@@ -481,6 +481,13 @@ Partial Public Class frmデータ構造移行
         m_DB_A.chb_edit = chb_edit_A.Checked
         Disp_DBdef_A()
     End Sub
+    Private Sub connectstr_A_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles connectstr_A.Validating
+        ' With 編集 on, the hand-typed connection string is what 接続 uses.
+        If connectstr_A.Text = m_DB_A.connectstr Then
+            Exit Sub
+        End If
+        m_DB_A.connectstr = connectstr_A.Text
+    End Sub
 #End Region
 #Region "Menu clear botton A"
     Private Sub btn_clear_A_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_clear_A.Click

@@ -301,6 +301,12 @@ Partial Public Class frmデータ構造移行
         End If
     End Sub
 
+    Private Sub connectstr_B_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles connectstr_B.Validating
+        If connectstr_B.Text <> m_DB_B.connectstr Then
+            m_DB_B.connectstr = connectstr_B.Text
+        End If
+    End Sub
+
     Private Sub btn_clear_B_Click(sender As Object, e As EventArgs) Handles btn_clear_B.Click
         Init_database_B()
         Init_table_B()

@@ -1500,6 +1500,8 @@ Module Modデータ構造参照
                                 outstr = outstr + ControlChars.Quote + dbreader.GetValue(i1).ToString + ControlChars.Quote
                             ElseIf DBd_type.type_class = 4 Then   '文字
                                 outstr = outstr + ControlChars.Quote + cnvcsvtext(dbreader.GetValue(i1).ToString) + ControlChars.Quote
+                            ElseIf DBd_type.type_class = 5 AndAlso TypeOf dbreader.GetValue(i1) Is Byte() Then   '16進法
+                                outstr = outstr + "0x" + BitConverter.ToString(CType(dbreader.GetValue(i1), Byte())).Replace("-", "")
                             Else
                                 outstr = outstr + dbreader.GetValue(i1).ToString
                             End If

@@ -491,6 +491,17 @@ Public Class Frmデータ構造参照
         '
     End Sub
 
+    ''' <summary>
+    ''' With 編集 on, the hand-typed connection string is what 接続 uses.
+    ''' </summary>
+    Private Sub connectstr_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles connectstr.Validating
+        '
+        If connectstr.Text <> m_DB.connectstr Then
+            m_DB.connectstr = connectstr.Text
+        End If
+        '
+    End Sub
+
     Private Sub btn_clear_Click(sender As Object, e As EventArgs) Handles btn_clear.Click
         '
         rbtn_top100.Checked = True

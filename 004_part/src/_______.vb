@@ -115,6 +115,12 @@ Partial Public Class Frmデータ構造比較
         Call Disp_DBdef_B()
     End Sub
 
+    Private Sub connectstr_B_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles connectstr_B.Validating
+        If connectstr_B.Text <> m_DB_B.connectstr Then
+            m_DB_B.connectstr = connectstr_B.Text
+        End If
+    End Sub
+
     Private Sub btn_clear_B_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_clear_B.Click
         Call Init_database_B()
         Call Init_table_B()

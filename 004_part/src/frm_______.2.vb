@@ -375,6 +375,13 @@ Partial Public Class Frmデータ構造比較
             Disp_DBdef_A()
         End If
     End Sub
+    Private Sub connectstr_A_Validating(sender As Object, e As CancelEventArgs) _
+                                        Handles connectstr_A.Validating
+        ' With 編集 on, the hand-typed connection string is what 接続 uses.
+        If connectstr_A.Text <> m_DB_A.connectstr Then
+            m_DB_A.connectstr = connectstr_A.Text
+        End If
+    End Sub
 #End Region
 #Region "A,B,Cボタンのイベント処理"
     Private Sub btn_clear_A_Click(sender As Object, e As EventArgs) _

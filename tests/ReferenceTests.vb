@@ -1,0 +1,232 @@
+' データ構造参照 (003_dbtool): each job R1 to R13 through the form and Modデータ構造参照, against the
+' SQL Server stand-in, and the rules the jobs rest on.
+Imports dbtool.Modデータ構造参照
+
+Public Class ReferenceTests
+    Private Function form_on_testdb() As dbtool.Frmデータ構造参照
+        use_folder("データ構造参照")
+        empty_database(S1)
+        exec(S1, "CREATE TABLE [ref_item] ([id] INT PRIMARY KEY, [name] VARCHAR(50), [price] DECIMAL(10,2), [created] DATETIME, [active] BIT, [data] VARBINARY(16))",
+             "CREATE INDEX [IDX_ref_name] ON [ref_item] ([name])",
+             "INSERT INTO [ref_item] VALUES (1, 'apple', 1.50, '2024-01-02 03:04:05', 1, 0x0102), (2, NULL, NULL, NULL, NULL, NULL), (3, 'cherry''s', 3.00, '2024-03-01', 0, 0xff)",
+             "CREATE TABLE [ref_line] ([order_no] INT, [line_no] INT, [qty] INT, [note] VARCHAR(100), PRIMARY KEY ([order_no], [line_no]))",
+             "INSERT INTO [ref_line] VALUES (1, 1, 5, 'first'), (1, 2, NULL, NULL), (2, 1, 7, 'x')")
+        Dim f As dbtool.Frmデータ構造参照 = mainform
+        If Not f.Visible Then f.Show()
+        click(f.btn_clear)
+        enter_text(f.server_name, "127.0.0.2")
+        enter_text(f.database_name, "testdb1")
+        enter_text(f.userID, "test1")
+        enter_text(f.password, "test1")
+        click(f.btn_connect)
+        Application.DoEvents()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub R2_種別と項目と手入力の接続文字列()
+        Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
+        f.DBbox.SelectedIndex = 0
+        Assert.Equal("A", f.database.Text)
+        Assert.True(f.DBsource.Enabled)
+        Assert.False(f.server_name.Enabled)
+        enter_text(f.DBsource, "C:\data\db1.mdb")
+        Assert.Equal("Driver={Microsoft Access Driver (*.mdb)};DBQ=C:\data\db1.mdb;UID=test1;PWD=test1;", f.connectstr.Text)
+        enter_text(f.database, "P")
+        Assert.Equal("Postgre", f.DBbox.Text)
+        Assert.True(f.odbc_driver.Enabled)
+        Assert.False(f.DBsource.Enabled)
+        Assert.Equal("Driver={PostgreSQL Unicode};SERVER=;DATABASE=;UID=test1;PWD=test1;", f.connectstr.Text)
+        f.chb_edit.Checked = True
+        Assert.True(f.connectstr.Enabled)
+        enter_text(f.connectstr, S1)
+        enter_text(f.server_name, "elsewhere")
+        Assert.Equal(S1, f.connectstr.Text)
+        click(f.btn_connect)
+        Assert.Contains("ref_item", column_texts(f.table_list, 3))
+        f.chb_edit.Checked = False
+    End Sub
+
+    <Fact>
+    Public Sub R3_接続で表と件数_設定の保存_失敗の表示()
+        Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
+        Assert.Equal({"ref_item", "ref_line"}, column_texts(f.table_list, 3))
+        Assert.Equal({"0000000003", "0000000003"}, column_texts(f.table_list, 6))
+        Init_data()
+        Assert.Equal(S1, m_DB.connectstr)
+        Assert.Equal("testdb1", m_DB.database_name)
+        enter_text(f.password, "wrong")
+        click(f.btn_connect)
+        Assert.Contains("Access denied", f.mainmsg_lab.Text)
+        Assert.Equal(0, f.main_tab.SelectedIndex)
+    End Sub
+
+    <Fact>
+    Public Sub R4_表を選ぶと索引_列_構造_SQL_先頭の行()
+        Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
+        select_table(f.table_list, "ref_item")
+        Assert.Equal({"id", "name"}, column_texts(f.index_list, 5))
+        Assert.Equal({"System.Int32", "System.String", "System.Decimal", "System.DateTime", "System.Boolean", "System.Byte[]"}, column_texts(f.column_list, 8))
+        Assert.Contains("Public Class C_ref_item", f.structure_str.Text)
+        Assert.Contains("dim price As Decimal", f.structure_str.Text)
+        Assert.Contains("CONSTRAINT [ref_item_PK] PRIMARY KEY ([id]))", f.SQLCREATE.Text)
+        Assert.Contains("CREATE INDEX [IDX_name] On ref_item ([name])", f.SQLCREATE.Text)
+        Assert.Contains("INSERT INTO [ref_item]", f.SQLINSERT.Text)
+        Assert.Contains("UPDATE [ref_item] SET", f.SQLUPDATE.Text)
+        Assert.Contains(" WHERE [ref_item].[id] = ", f.SQLSELECT.Text)
+        Assert.Equal("ref_item", f.main_tab.TabPages(9).Text)
+        Assert.Equal({"1", "2", "3"}, column_texts(f.data_list, 1))
+        Assert.Equal({"apple", "Null", "cherry's"}, column_texts(f.data_list, 2))
+        Assert.Equal({"表示不可", "Null", "表示不可"}, column_texts(f.data_list, 6))
+    End Sub
+
+    <Fact>
+    Public Sub R5_全件とWHERE句で検索()
+        Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
+        select_table(f.table_list, "ref_line")
+        click(f.rbtn_selectall)
+        enter_text(f.SQLWHERE, "[order_no] = 1")
+        click(f.btn_検索)
+        Assert.Equal({"1", "2"}, column_texts(f.data_list, 2))
+        ' The ORDER BY follows the key of two columns.
+        Assert.Equal(" WHERE [qty] > 0 ORDER BY [order_no],[line_no]", where_orderby(f, "[qty] > 0"))
+    End Sub
+
+    <Fact>
+    Public Sub R6_CSV出力()
+        Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
+        select_table(f.table_list, "ref_item")
+        Dim path As String = IO.Path.Combine(gplib.gpbase.cur_path, "ref_item.csv")
+        IO.File.Delete(path)
+        Assert.Equal(1, answer_dialogs(Sub() click(f.btn_CSV出力)))
+        Assert.Equal(path, m_data.Filepath)
+        Assert.Equal({"id,name,price,created,active,data",
+                      "1,""apple"",1.50,""2024/01/02 3:04:05"",True,0x0102",
+                      "2,"""",0,"""",FALSE,0x00",
+                      "3,""cherry's"",3.00,""2024/03/01 0:00:00"",False,0xFF"}, IO.File.ReadAllLines(path))
+    End Sub
+
+    <Fact>
+    Public Sub R7_CSV入力で更新と追加_キーの無いCSVは断る()
+        Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
+        select_table(f.table_list, "ref_item")
+        m_data.Filepath = IO.Path.Combine(gplib.gpbase.cur_path, "ref_item.csv")
+        csvtextoutput()
+        Dim lines As List(Of String) = IO.File.ReadAllLines(m_data.Filepath).ToList()
+        lines(1) = lines(1).Replace("""apple""", """apple pie""")
+        lines.Add("4,""date"",4.25,""2024/04/01 0:00:00"",True,0x0A0B")
+        IO.File.WriteAllLines(m_data.Filepath, lines)
+        answer_dialogs(Sub() click(f.btn_CSV入力))
+        Assert.Equal("apple pie", scalar(S1, "SELECT [name] FROM [ref_item] WHERE [id] = 1"))
+        Assert.Equal(CType({1, 2}, Byte()), scalar(S1, "SELECT [data] FROM [ref_item] WHERE [id] = 1"))
+        Assert.Equal(4.25D, scalar(S1, "SELECT [price] FROM [ref_item] WHERE [id] = 4"))
+        Assert.Equal("0000000004", column_texts(f.table_list, 6)(0))
+        IO.File.WriteAllLines(m_data.Filepath, {"name,price", """x"",1"})
+        Assert.Equal(2, answer_dialogs(Sub() click(f.btn_CSV入力)))
+        Assert.Equal(4L, scalar(S1, "SELECT COUNT(*) FROM [ref_item]"))
+    End Sub
+
+    <Fact>
+    Public Sub R8_全件WHERE句検索と出力の後に削除()
+        Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
+        select_table(f.table_list, "ref_line")
+        Assert.False(f.btn_削除.Enabled)
+        click(f.rbtn_selectall)
+        enter_text(f.SQLWHERE, "[order_no] = 1")
+        click(f.btn_検索)
+        Assert.False(f.btn_削除.Enabled)
+        answer_dialogs(Sub() click(f.btn_CSV出力))
+        Assert.True(f.btn_削除.Enabled)
+        answer_dialogs(Sub() click(f.btn_削除))
+        Assert.Equal(1L, scalar(S1, "SELECT COUNT(*) FROM [ref_line]"))
+        Assert.Equal(0, f.data_list.Items.Count)
+        ' Any change of the WHERE text takes the permission back.
+        f.SQLWHERE.Text = "[order_no] = 2"
+        Application.DoEvents()
+        click(f.btn_検索)
+        Assert.False(f.btn_削除.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub R9_チェックした表のデータ削除_NULL初期化_表削除()
+        Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
+        f.main_tab.SelectedIndex = 1
+        Application.DoEvents()
+        f.table_list.Items(0).Checked = True
+        Assert.True(f.btn_NULL項目初期化.Enabled)
+        answer_dialogs(Sub() click(f.btn_NULL項目初期化))
+        Assert.Equal(0L, scalar(S1, "SELECT COUNT(*) FROM [ref_item] WHERE [name] IS NULL OR [price] IS NULL OR [active] IS NULL OR [data] IS NULL OR [created] IS NULL"))
+        Assert.Equal("", scalar(S1, "SELECT [name] FROM [ref_item] WHERE [id] = 2"))
+        f.table_list.Items(0).Checked = False
+        f.table_list.Items(1).Checked = True
+        answer_dialogs(Sub() click(f.btn_データ削除))
+        Assert.Equal(0L, scalar(S1, "SELECT COUNT(*) FROM [ref_line]"))
+        Assert.Equal({"0000000003", "0000000000"}, column_texts(f.table_list, 6))
+        f.table_list.Items(0).Checked = True
+        click(f.btn_選択クリア)
+        Assert.Equal(0, f.table_list.CheckedItems.Count)
+        Assert.False(f.btn_テーブル削除.Enabled)
+        f.table_list.Items(1).Checked = True
+        answer_dialogs(Sub() click(f.btn_テーブル削除))
+        Assert.Equal({"ref_item"}, column_texts(f.table_list, 3))
+    End Sub
+
+    <Fact>
+    Public Sub R10_コピーボタンでクリップボードへ()
+        Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
+        select_table(f.table_list, "ref_item")
+        For Each pair As Tuple(Of Button, TextBox) In {Tuple.Create(f.btn_structurecopy, f.structure_str), Tuple.Create(f.btn_sqlcreatecopy, f.SQLCREATE),
+                                                       Tuple.Create(f.btn_sqlinsertcopy, f.SQLINSERT), Tuple.Create(f.btn_sqlupdatecopy, f.SQLUPDATE),
+                                                       Tuple.Create(f.btn_sqlselectcopy, f.SQLSELECT)}
+            Clipboard.SetText("-")
+            raise(pair.Item1, "OnClick", EventArgs.Empty)
+            Assert.Equal(pair.Item2.Text, Clipboard.GetText())
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub R13_クリアで定義を戻し_終了で閉じる()
+        Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
+        select_table(f.table_list, "ref_item")
+        click(f.btn_clear)
+        Assert.Equal("S", f.database.Text)
+        Assert.Equal("", f.server_name.Text)
+        Assert.Equal(0, f.table_list.Items.Count)
+        Assert.Equal(0, f.data_list.Items.Count)
+        Assert.Equal("*****Data*****", f.main_tab.TabPages(9).Text)
+        Dim other As New dbtool.Frmデータ構造参照
+        other.Show()
+        click(other.btn_終了)
+        Assert.True(other.IsDisposed)
+        m_Scrn_status.firstitem = f.database
+    End Sub
+
+    <Fact>
+    Public Sub CSVの値とCSV出力ボタンの規則()
+        Dim sqlvalue As Func(Of String, Integer, String) = Function(value, type_class) CStr(GetType(dbtool.Modデータ構造参照).GetMethod("csv_sqlvalue", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).Invoke(Nothing, {value, type_class}))
+        Assert.Equal("-1.5E3", sqlvalue("-1.5E3", 1))
+        Assert.Equal("False", sqlvalue("False", 2))
+        Assert.Equal("0x0AFF", sqlvalue("0x0AFF", 5))
+        Assert.Equal("'0xZZ'", sqlvalue("0xZZ", 5))
+        Assert.Equal("'abc'", sqlvalue("abc", 1))
+        Assert.Equal("a'b", sqlvalue("a'b", 4))
+        Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
+        select_table(f.table_list, "ref_line")
+        Assert.True(f.btn_CSV出力.Enabled)
+        click(f.rbtn_selectall)
+        enter_text(f.SQLWHERE, "[order_no] = 9")
+        click(f.btn_検索)
+        Assert.False(f.btn_CSV出力.Enabled)
+        click(f.rbtn_top100)
+        click(f.btn_検索)
+        Assert.True(f.btn_CSV出力.Enabled)
+    End Sub
+
+    ''' <summary>
+    ''' The WHERE / ORDER BY text that Disp_data appends to its SELECT.
+    ''' </summary>
+    Private Function where_orderby(ByVal f As dbtool.Frmデータ構造参照, ByVal where As String) As String
+        f.SQLWHERE.Text = where
+        Return CStr(GetType(dbtool.Frmデータ構造参照).GetMethod("set_whereorderby", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {m_tablename}))
+    End Function
+End Class
