@@ -2,7 +2,9 @@
 ' resource "System.Data.Odbc.OdbcMetaData.xml", so OdbcConnection.GetSchema throws
 ' ArgumentNullException (xmlStream). This launcher starts a program (or a test runner) in a new
 ' AppDomain that uses the program's own .exe.config, and answers AppDomain.ResourceResolve for
-' that resource name there with this assembly, which embeds a plain metadata XML.
+' that resource name there with this assembly, which embeds a plain metadata XML. As Windows Forms
+' does on Windows, an exception left unhandled by a window's event is shown in the thread exception
+' dialog (Continue / Quit) instead of ending the program as Mono does.
 ' Usage: mono launcher.exe <program.exe> [arguments...]
 Module launcher
     Function Main(ByVal args As String()) As Integer
@@ -22,6 +24,13 @@ Public Class OdbcMetaDataResolver
 
     Public Sub Register()
         AddHandler AppDomain.CurrentDomain.ResourceResolve, AddressOf Resolve
+        AddHandler System.Windows.Forms.Application.ThreadException, AddressOf Show_exception
+    End Sub
+
+    Private Sub Show_exception(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
+        If New System.Windows.Forms.ThreadExceptionDialog(e.Exception).ShowDialog() = System.Windows.Forms.DialogResult.Abort Then
+            System.Windows.Forms.Application.Exit()
+        End If
     End Sub
 
     Private Function Resolve(ByVal sender As Object, ByVal e As ResolveEventArgs) As System.Reflection.Assembly
