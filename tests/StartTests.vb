@@ -1,5 +1,6 @@
 ' Start of each program: the window's Load fills the combo boxes and shows the settings saved by
 ' the last connect, Enter moves to the next field, and a column-header click sorts the list.
+' Each start opens a window of its own, as Main does, and leaves the module's window to the jobs.
 Public Class StartTests
     Private Const HEADER As String = "database,odbc_driver,DBsource,server_name,database_name,userID,password,chb_edit,connectstr"
     Private Const SAVED_S As String = "S,""SQL Server"","""",127.0.0.2,testdb1,test1,test1,False,""" & S1 & """"
@@ -14,7 +15,7 @@ Public Class StartTests
         use_folder("データ構造参照")
         save_settings(SAVED_S)
         dbtool.Modデータ構造参照.Init_data()
-        Dim f As dbtool.Frmデータ構造参照 = dbtool.Modデータ構造参照.mainform
+        Dim f As New dbtool.Frmデータ構造参照
         f.Show()
         Application.DoEvents()
         Assert.Equal(5, f.DBbox.Items.Count)
@@ -23,6 +24,8 @@ Public Class StartTests
         f.ActiveControl = f.server_name
         raise(f, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Same(f.database_name, f.ActiveControl)
+        f.Close()
+        dbtool.Modデータ構造参照.m_Scrn_status.firstitem = dbtool.Modデータ構造参照.mainform.database
     End Sub
 
     <Fact>
@@ -30,7 +33,7 @@ Public Class StartTests
         use_folder("データ構造移行")
         save_settings(SAVED_S, SAVED_P)
         データ構造移行.modデータ構造移行.Init_data()
-        Dim f As データ構造移行.frmデータ構造移行 = データ構造移行.modデータ構造移行.mainform
+        Dim f As New データ構造移行.frmデータ構造移行
         f.Show()
         Application.DoEvents()
         Assert.Equal(5, f.DBbox_A.Items.Count)
@@ -41,6 +44,8 @@ Public Class StartTests
         f.ActiveControl = f.server_name_A
         raise(f, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Same(f.database_name_A, focused(f))
+        f.Close()
+        データ構造移行.modデータ構造移行.m_Scrn_status.firstitem = データ構造移行.modデータ構造移行.mainform.database_A
     End Sub
 
     <Fact>
@@ -48,7 +53,7 @@ Public Class StartTests
         use_folder("データ構造比較")
         save_settings(SAVED_P, SAVED_S)
         データ構造比較.Modデータ構造比較.Init_data()
-        Dim f As データ構造比較.Frmデータ構造比較 = データ構造比較.Modデータ構造比較.mainform
+        Dim f As New データ構造比較.Frmデータ構造比較
         f.Show()
         Application.DoEvents()
         Assert.Equal(5, f.DBbox_A.Items.Count)
@@ -58,6 +63,8 @@ Public Class StartTests
         f.ActiveControl = f.server_name_A
         raise(f, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Same(f.database_name_A, focused(f))
+        f.Close()
+        データ構造比較.Modデータ構造比較.m_Scrn_status.firstitem = データ構造比較.Modデータ構造比較.mainform.database_A
     End Sub
 
     ''' <summary>
@@ -67,22 +74,20 @@ Public Class StartTests
     <Fact>
     Public Sub 見出しクリックで並べ替え()
         use_folder("データ構造参照")
-        dbtool.Modデータ構造参照.Init_data()
-        Dim f As dbtool.Frmデータ構造参照 = dbtool.Modデータ構造参照.mainform
+        Dim f As New dbtool.Frmデータ構造参照
         f.Show()
-        Application.DoEvents()
         f.main_tab.SelectedIndex = 1
         Application.DoEvents()
-        f.table_list.Items.Clear()
         For Each row As String() In {New String() {"00002", "", "", "b"}, New String() {"00010", "", "", "a"}, New String() {"00001", "", "", "c"}}
             f.table_list.Items.Add(New ListViewItem(row))
         Next
         raise(f.table_list, "OnColumnClick", New ColumnClickEventArgs(3))
-        Assert.Equal({"a", "b", "c"}, f.table_list.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text).ToArray())
+        Assert.Equal({"a", "b", "c"}, column_texts(f.table_list, 3))
         raise(f.table_list, "OnColumnClick", New ColumnClickEventArgs(3))
-        Assert.Equal({"c", "b", "a"}, f.table_list.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text).ToArray())
+        Assert.Equal({"c", "b", "a"}, column_texts(f.table_list, 3))
         raise(f.table_list, "OnColumnClick", New ColumnClickEventArgs(0))
-        Assert.Equal({"00001", "00002", "00010"}, f.table_list.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
-        f.table_list.Items.Clear()
+        Assert.Equal({"00001", "00002", "00010"}, column_texts(f.table_list, 0))
+        f.Close()
+        dbtool.Modデータ構造参照.m_Scrn_status.firstitem = dbtool.Modデータ構造参照.mainform.database
     End Sub
 End Class
