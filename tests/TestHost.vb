@@ -141,4 +141,20 @@ Public Module TestHost
         End If
         Application.DoEvents()
     End Sub
+
+    ''' <summary>
+    ''' The rows of a two-column query as "a,b;a,b;".
+    ''' </summary>
+    Public Function query_text(ByVal connectstr As String, ByVal sql As String) As String
+        Dim text As New System.Text.StringBuilder()
+        Using cn As New OdbcConnection(connectstr)
+            cn.Open()
+            Using rd As OdbcDataReader = New OdbcCommand(sql, cn).ExecuteReader()
+                Do While rd.Read()
+                    text.Append(rd.GetValue(0)).Append(",").Append(rd.GetValue(1)).Append(";")
+                Loop
+            End Using
+        End Using
+        Return text.ToString()
+    End Function
 End Module
