@@ -169,7 +169,7 @@ Public Class DblibTests
         Dim columns As New List(Of DB_column) From {col("id", "int"), col("name", "nvarchar", 50), col("price", "decimal", 10, 2), col("shape", "no_such_type")}
         Dim indexes As New List(Of DB_index) From {idx("PK", "id", 0), idx("IDX", "name", 1)}
         Dim q As String = Chr(34)
-        Assert.Equal("CREATE TABLE [t] (" & q & vbCrLf &
+        Assert.Equal("sql = " & q & "CREATE TABLE [t] (" & q & vbCrLf &
                      "sql = sql & " & q & "[id] int" & q & vbCrLf &
                      "sql = sql & " & q & ",[name] nvarchar(50)" & q & vbCrLf &
                      "sql = sql & " & q & ",[price] decimal(10,2)" & q & vbCrLf &

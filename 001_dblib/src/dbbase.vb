@@ -1853,8 +1853,8 @@ Public Class dbbase
 
 
     ''' <summary>
-    ''' Returns VB source text, not plain SQL. The first line opens with CREATE TABLE, and each
-    ''' column then follows on its own line of the form sql = sql &amp; ",[name] type(size)". Unique
+    ''' Returns VB source text, not plain SQL. The first line is sql = "CREATE TABLE [name] (", and
+    ''' each column then follows on its own line of the form sql = sql &amp; ",[name] type(size)". Unique
     ''' index columns are added as a PRIMARY KEY constraint, and each non-unique index column gets
     ''' its own sql = "CREATE INDEX ..." line.
     ''' </summary>
@@ -1872,7 +1872,7 @@ Public Class dbbase
         ' テーブルの作成
         '-------------------------------
         If column_list.Count > 0 Then
-            ret_text &= "CREATE TABLE [" & tablename & "] (" & Chr(34)
+            ret_text &= "sql = " & Chr(34) & "CREATE TABLE [" & tablename & "] (" & Chr(34)
             For i = 0 To column_list.Count - 1
                 wk_column = column_list(i)
                 DBd_type = get_DB_データ型(database, wk_column.C_TYPE_NAME)
