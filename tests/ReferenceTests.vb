@@ -88,6 +88,12 @@ Public Class ReferenceTests
         enter_text(f.SQLWHERE, "[order_no] = 1")
         click(f.btn_検索)
         Assert.Equal({"1", "2"}, column_texts(f.data_list, 2))
+        ' The next table shows its own first rows, without the WHERE text typed for this one.
+        f.main_tab.SelectedIndex = 1
+        select_table(f.table_list, "ref_item")
+        Assert.Equal({"1", "2", "3"}, column_texts(f.data_list, 1))
+        Assert.Equal("", f.SQLWHERE.Text)
+        select_table(f.table_list, "ref_line")
         ' The ORDER BY follows the key of two columns.
         Assert.Equal(" WHERE [qty] > 0 ORDER BY [order_no],[line_no]", where_orderby(f, "[qty] > 0"))
     End Sub
@@ -226,7 +232,7 @@ Public Class ReferenceTests
     ''' The WHERE / ORDER BY text that Disp_data appends to its SELECT.
     ''' </summary>
     Private Function where_orderby(ByVal f As dbtool.Frmデータ構造参照, ByVal where As String) As String
-        f.SQLWHERE.Text = where
+        enter_text(f.SQLWHERE, where)
         Return CStr(GetType(dbtool.Frmデータ構造参照).GetMethod("set_whereorderby", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {m_tablename}))
     End Function
 End Class
