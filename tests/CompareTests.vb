@@ -26,17 +26,6 @@ Public Class CompareTests
         Return f
     End Function
 
-    Private Sub define(ByVal server As TextBox, ByVal database As TextBox, ByVal user As TextBox, ByVal password As TextBox, ByVal name As String, ByVal login As String)
-        enter_text(server, "127.0.0.2")
-        enter_text(database, name)
-        enter_text(user, login)
-        enter_text(password, login)
-    End Sub
-
-    Private Function checked_names(ByVal list As ListView) As String()
-        Return list.CheckedItems.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(3).Text).OrderBy(Function(n) n).ToArray()
-    End Function
-
     <Fact>
     Public Sub C2_両方に接続_欠けと違いの表に印_設定の保存()
         Dim f As データ構造比較.Frmデータ構造比較 = form_on_testdbs()

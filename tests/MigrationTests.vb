@@ -29,17 +29,6 @@ Public Class MigrationTests
         Return f
     End Function
 
-    Private Sub define(ByVal server As TextBox, ByVal database As TextBox, ByVal user As TextBox, ByVal password As TextBox, ByVal name As String, ByVal login As String)
-        enter_text(server, "127.0.0.2")
-        enter_text(database, name)
-        enter_text(user, login)
-        enter_text(password, login)
-    End Sub
-
-    Private Function checked_names(ByVal list As ListView) As String()
-        Return list.CheckedItems.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(3).Text).OrderBy(Function(n) n).ToArray()
-    End Function
-
     <Fact>
     Public Sub M2_両方に接続_構造とデータで印が変わる_設定の保存()
         Dim f As データ構造移行.frmデータ構造移行 = form_on_testdbs()

@@ -14,10 +14,7 @@ Public Class ReferenceTests
         Dim f As dbtool.Frmデータ構造参照 = mainform
         If Not f.Visible Then f.Show()
         click(f.btn_clear)
-        enter_text(f.server_name, "127.0.0.2")
-        enter_text(f.database_name, "testdb1")
-        enter_text(f.userID, "test1")
-        enter_text(f.password, "test1")
+        define(f.server_name, f.database_name, f.userID, f.password, "testdb1", "test1")
         click(f.btn_connect)
         Application.DoEvents()
         Return f

@@ -157,4 +157,21 @@ Public Module TestHost
         End Using
         Return text.ToString()
     End Function
+
+    ''' <summary>
+    ''' Types one side's definition for the stand-in: server, database, login and password.
+    ''' </summary>
+    Public Sub define(ByVal server As TextBox, ByVal database As TextBox, ByVal user As TextBox, ByVal password As TextBox, ByVal name As String, ByVal login As String)
+        enter_text(server, "127.0.0.2")
+        enter_text(database, name)
+        enter_text(user, login)
+        enter_text(password, login)
+    End Sub
+
+    ''' <summary>
+    ''' The TABLE_NAME of the checked rows of a table list, in name order.
+    ''' </summary>
+    Public Function checked_names(ByVal list As ListView) As String()
+        Return list.CheckedItems.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(3).Text).OrderBy(Function(n) n).ToArray()
+    End Function
 End Module
