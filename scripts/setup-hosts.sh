@@ -2,6 +2,7 @@
 # Sets up what the programs and the tests run on, and starts the database hosts when they are
 # not running:
 #   Mono (Windows Forms, ODBC), unixODBC, Xvfb and xdg-utils from Debian;
+#   the ja_JP.UTF-8 locale that the programs run in (Mono's Encoding.Default follows its charset);
 #   kind M: MariaDB, with MariaDB Connector/ODBC registered as "MySQL ODBC 5.3 Unicode Driver";
 #   kind P: PostgreSQL, with psqlODBC ("PostgreSQL Unicode");
 #   kind S: the SQL Server stand-in (stubs/sqlserver) on 127.0.0.2:3306 in front of MariaDB,
@@ -13,7 +14,7 @@ cd "$(dirname "$0")/.."
 
 packages="mono-devel libmono-system-windows-forms4.0-cil libmono-system-data4.0-cil
   libmono-system-xml-linq4.0-cil unixodbc odbc-mariadb odbc-postgresql mariadb-server
-  postgresql xvfb xdg-utils"
+  postgresql xvfb xdg-utils locales"
 missing=""
 for p in $packages; do
   dpkg-query -W -f='${Status}' "$p" 2>/dev/null | grep -q "ok installed" || missing="$missing $p"
@@ -21,6 +22,10 @@ done
 if [ -n "$missing" ]; then
   apt-get update -qq
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $missing >/dev/null
+fi
+
+if ! locale -a | grep -qx ja_JP.utf8; then
+  localedef -i ja_JP -f UTF-8 ja_JP.UTF-8
 fi
 
 for name in "SQL Server" "MySQL ODBC 5.3 Unicode Driver"; do

@@ -98,6 +98,7 @@ Public Class ReferenceTests
     <Fact>
     Public Sub R6_CSV出力()
         Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
+        exec(S1, "UPDATE [ref_item] SET [name] = '日本語テスト' WHERE [id] = 3")
         select_table(f.table_list, "ref_item")
         Dim path As String = IO.Path.Combine(gplib.gpbase.cur_path, "ref_item.csv")
         IO.File.Delete(path)
@@ -106,7 +107,7 @@ Public Class ReferenceTests
         Assert.Equal({"id,name,price,created,active,data",
                       "1,""apple"",1.50,""2024/01/02 3:04:05"",True,0x0102",
                       "2,"""",0,"""",FALSE,0x00",
-                      "3,""cherry's"",3.00,""2024/03/01 0:00:00"",False,0xFF"}, IO.File.ReadAllLines(path))
+                      "3,""日本語テスト"",3.00,""2024/03/01 0:00:00"",False,0xFF"}, IO.File.ReadAllLines(path))
     End Sub
 
     <Fact>
