@@ -13,7 +13,8 @@ Public Class MigrationTests
              "CREATE TABLE [mig_line] ([order_no] INT, [line_no] INT, [qty] FLOAT, PRIMARY KEY ([order_no], [line_no]))",
              "CREATE TABLE [mig_same] ([id] INT PRIMARY KEY, [code] VARCHAR(10), [note] VARCHAR(20))",
              "INSERT INTO [mig_same] VALUES (1, 'a', NULL), (2, 'b', 'x')",
-             "CREATE TABLE [mig_diff] ([id] INT PRIMARY KEY, [v] VARCHAR(10))")
+             "CREATE TABLE [mig_diff] ([id] INT PRIMARY KEY, [v] VARCHAR(10))",
+             "CREATE TABLE [mig_memo] ([id] INT, [memo] VARCHAR(30))", "CREATE INDEX [IDX_mig_memo] ON [mig_memo] ([memo])")
         exec(S2, "CREATE TABLE [mig_same] ([id] INT PRIMARY KEY, [code] VARCHAR(10), [note] VARCHAR(20))",
              "INSERT INTO [mig_same] VALUES (9, 'old', 'old')",
              "CREATE TABLE [mig_diff] ([id] INT PRIMARY KEY, [w] DATETIME, [x] INT, [y] INT)")
@@ -32,10 +33,10 @@ Public Class MigrationTests
     <Fact>
     Public Sub M2_両方に接続_構造とデータで印が変わる_設定の保存()
         Dim f As データ構造移行.frmデータ構造移行 = form_on_testdbs()
-        Assert.Equal({"mig_diff", "mig_item", "mig_line", "mig_same"}, column_texts(f.table_list_A, 3).OrderBy(Function(n) n).ToArray())
+        Assert.Equal({"mig_diff", "mig_item", "mig_line", "mig_memo", "mig_same"}, column_texts(f.table_list_A, 3).OrderBy(Function(n) n).ToArray())
         Assert.Equal({"mig_diff", "mig_same"}, column_texts(f.table_list_B, 3))
         Assert.Equal({"0000000000", "0000000001"}, column_texts(f.table_list_B, 6))
-        Assert.Equal({"mig_item", "mig_line"}, checked_names(f.table_list_A))
+        Assert.Equal({"mig_item", "mig_line", "mig_memo"}, checked_names(f.table_list_A))
         Assert.True(f.btn_実行.Enabled)
         click(f.rbtn_データ)
         Assert.Equal({"mig_same"}, checked_names(f.table_list_A))
@@ -62,8 +63,10 @@ Public Class MigrationTests
     Public Sub M4_構造の実行で表を作る()
         Dim f As データ構造移行.frmデータ構造移行 = form_on_testdbs()
         answer_dialogs(Sub() click(f.btn_実行))
-        Assert.Equal({"mig_diff", "mig_item", "mig_line", "mig_same"}, column_texts(f.table_list_B, 3).OrderBy(Function(n) n).ToArray())
+        Assert.Equal({"mig_diff", "mig_item", "mig_line", "mig_memo", "mig_same"}, column_texts(f.table_list_B, 3).OrderBy(Function(n) n).ToArray())
         Assert.Equal("id,PRIMARY;name,IDX_mig_name;", key_columns(S2, "mig_item"))
+        Assert.Equal("memo,IDX_mig_memo;", key_columns(S2, "mig_memo"))
+        Assert.Equal("id int(11);memo varchar(30);", column_types(S2, "mig_memo"))
         Assert.Equal("line_no,PRIMARY;order_no,PRIMARY;", key_columns(S2, "mig_line"))
         Assert.Equal("active bit(1);created datetime;id int(11);name varchar(50);price decimal(10,2);", column_types(S2, "mig_item"))
         Assert.Equal(0L, scalar(S2, "SELECT COUNT(*) FROM [mig_item]"))
@@ -84,12 +87,23 @@ Public Class MigrationTests
     <Fact>
     Public Sub M5_データの実行で移行先を入れ替える()
         Dim f As データ構造移行.frmデータ構造移行 = form_on_testdbs()
+        exec(S2, "CREATE TABLE [mig_line] ([order_no] INT, [line_no] INT, [qty] FLOAT, PRIMARY KEY ([order_no], [line_no]))", "INSERT INTO [mig_line] VALUES (5, 5, 1)")
+        click(f.btn_connect_B)
         click(f.rbtn_データ)
+        Assert.Equal({"mig_line", "mig_same"}, checked_names(f.table_list_A))
+        ' A table unchecked by hand is left as it is on B.
+        f.table_list_A.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(3).Text = "mig_line").Checked = False
         answer_dialogs(Sub() click(f.btn_実行))
+        Assert.Equal(1L, scalar(S2, "SELECT COUNT(*) FROM [mig_line]"))
         Assert.Equal(2L, scalar(S2, "SELECT COUNT(*) FROM [mig_same]"))
         Assert.Equal("", scalar(S2, "SELECT [note] FROM [mig_same] WHERE [id] = 1"))
         Assert.Equal("x", scalar(S2, "SELECT [note] FROM [mig_same] WHERE [id] = 2"))
         Assert.Equal(0L, scalar(S2, "SELECT COUNT(*) FROM [mig_same] WHERE [id] = 9"))
+        ' The run marks the lists anew; once every mark is taken off by hand, 実行 is off.
+        For Each item As ListViewItem In f.table_list_A.CheckedItems.Cast(Of ListViewItem)().ToList()
+            item.Checked = False
+        Next
+        Assert.False(f.btn_実行.Enabled)
     End Sub
 
     <Fact>

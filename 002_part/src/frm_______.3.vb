@@ -630,18 +630,15 @@ Partial Public Class frmデータ構造移行
 
 #Region " Table A ItemChecked "
     ''' <summary>
-    ''' Only a user check is acted on, and only when the table can be moved. In structure mode the
-    ''' table must not already exist on B; otherwise compare_table_A2B must pass. A refused check is
-    ''' undone by setting Checked back to False, which re-enters this handler and leaves at the
-    ''' unchecked test.
+    ''' Only a user's change is acted on: an uncheck is recorded, a check only when the table can
+    ''' be moved. In structure mode the table must not already exist on B; otherwise
+    ''' compare_table_A2B must pass. A refused check is undone by setting Checked back to False,
+    ''' which re-enters this handler and leaves at the model test, since it was never recorded.
     ''' </summary>
     Private Sub table_list_A_ItemChecked(ByVal sender As Object, ByVal e As ItemCheckedEventArgs) Handles table_list_A.ItemChecked
         ' Check changes made by Disp_tables_A and the clear button run under displaying, so only
         ' user clicks reach the rules below.
         If m_Scrn_status.displaying = True Then Exit Sub
-        If e.Item.Checked = False Then
-            Exit Sub
-        End If
         Dim selectitem As ListViewItem
         selectitem = table_list_A.Items.Item(e.Item.Index)
 

@@ -561,8 +561,9 @@ Module modデータ構造移行
             non_unique = 0
             column_cnt2 = 0
             ' Index rows must arrive grouped by index name. The CREATE TABLE text is still open
-            ' when the first group starts; it is closed and run only when a key group
-            ' (I_NON_UNIQUE = 0) ends, so the key rows must come first.
+            ' when the first group starts; it is closed and run when a key group (I_NON_UNIQUE =
+            ' 0) ends, or before the first CREATE INDEX of a table without a key, so the key rows
+            ' must come first.
             For column_cnt = 0 To m_indexlist_A.Count - 1
                 DB_index0 = m_indexlist_A(column_cnt)
                 If index_name <> DB_index0.I_INDEX_NAME Then
@@ -586,6 +587,7 @@ Module modデータ構造移行
                     Else
                         ' Each non-unique index becomes its own CREATE INDEX statement, replacing
                         ' the text already run.
+                        If column_cnt = 0 Then Call dbexcute_B(sql + ")")
                         sql = "CREATE INDEX [" + DB_index0.I_INDEX_NAME + "] ON " + m_tablename_A + " ("
                     End If
 
