@@ -10,7 +10,7 @@ Public Class CompareTests
         exec(S1, "CREATE TABLE [cmp_same] ([id] INT PRIMARY KEY, [name] VARCHAR(20))",
              "CREATE TABLE [cmp_changed] ([id] INT PRIMARY KEY, [name] VARCHAR(20), [qty] INT, [price] DECIMAL(10,2), [memo] VARCHAR(30))",
              "INSERT INTO [cmp_changed] VALUES (1, 'a', 1, 1.50, NULL), (2, 'b', 2, 2.50, 'm')",
-             "CREATE TABLE [cmp_only_a] ([id] INT PRIMARY KEY, [name] VARCHAR(20))")
+             "CREATE TABLE [cmp_only_a] ([id] INT, [name] VARCHAR(20))")
         exec(S2, "CREATE TABLE [cmp_same] ([id] INT PRIMARY KEY, [name] VARCHAR(20))",
              "CREATE TABLE [cmp_changed] ([id] INT PRIMARY KEY, [name] VARCHAR(50), [qty] VARCHAR(10), [price] DECIMAL(10,2), [extra] DATETIME)",
              "CREATE TABLE [cmp_only_b] ([k] INT PRIMARY KEY, [note] VARCHAR(30))",
@@ -36,6 +36,13 @@ Public Class CompareTests
         Init_data()
         Assert.Equal(S1, m_DB_A.connectstr)
         Assert.Equal(S2, m_DB_B.connectstr)
+        ' B connected first, then A: B's list shows its marks too.
+        click(f.btn_clear_A)
+        click(f.btn_connect_B)
+        Assert.Equal(0, f.table_list_B.CheckedItems.Count)
+        define(f.server_name_A, f.database_name_A, f.userID_A, f.password_A, "testdb1", "test1")
+        click(f.btn_connect_A)
+        Assert.Equal({"cmp_changed", "cmp_only_b"}, checked_names(f.table_list_B))
     End Sub
 
     <Fact>
@@ -62,6 +69,9 @@ Public Class CompareTests
         Assert.Equal("", f.SQLALTER_B.Text)
         select_table(f.table_list_A, "cmp_only_a")
         Assert.StartsWith("sql = ""CREATE TABLE [cmp_only_a] (", f.SQLALTER_B.Text)
+        ' The text of a table without a key or index creates it on the other side.
+        exec(S2, vb_sql(f.SQLALTER_B.Text))
+        Assert.Equal("id int(11);name varchar(20);", query_text(S2, "SELECT CONCAT(COLUMN_NAME, ' ', COLUMN_TYPE), '' FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = 'cmp_only_a' ORDER BY COLUMN_NAME").Replace(",;", ";"))
     End Sub
 
     <Fact>

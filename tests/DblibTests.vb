@@ -176,6 +176,12 @@ Public Class DblibTests
                      "sql = sql & " & q & ",CONSTRAINT [t_PK] PRIMARY KEY ([id]))" & q & vbCrLf & vbCrLf &
                      "sql = " & q & "CREATE INDEX [IDX_name] On t ([name])" & q & vbCrLf & vbCrLf,
                      get_SQLCREATE("S", "t", columns, indexes))
+        ' Without a key the column list is closed by a line of its own, before any CREATE INDEX.
+        Dim one As List(Of DB_column) = columns.Take(1).ToList()
+        Dim table As String = "sql = " & q & "CREATE TABLE [t] (" & q & vbCrLf & "sql = sql & " & q & "[id] int" & q & vbCrLf & "sql = sql & " & q & ")" & q & vbCrLf
+        Assert.Equal(table, get_SQLCREATE("S", "t", one, New List(Of DB_index)))
+        Assert.Equal(table & vbCrLf & "sql = " & q & "CREATE INDEX [IDX_id] On t ([id])" & q & vbCrLf & vbCrLf,
+                     get_SQLCREATE("S", "t", one, New List(Of DB_index) From {idx("IDX", "id", 1)}))
     End Sub
 
     <Fact>

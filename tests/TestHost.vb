@@ -169,6 +169,19 @@ Public Module TestHost
     End Sub
 
     ''' <summary>
+    ''' The SQL statements of a generated VB text: each sql = "..." line starts one, each
+    ''' sql = sql & "..." line adds to it.
+    ''' </summary>
+    Public Function vb_sql(ByVal text As String) As String()
+        Dim sqls As New List(Of String)
+        For Each line As String In text.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+            Dim part As String = line.Substring(line.IndexOf(Chr(34)) + 1).TrimEnd(Chr(34))
+            If line.StartsWith("sql = sql & ") Then sqls(sqls.Count - 1) &= part Else sqls.Add(part)
+        Next
+        Return sqls.ToArray()
+    End Function
+
+    ''' <summary>
     ''' The TABLE_NAME of the checked rows of a table list, in name order.
     ''' </summary>
     Public Function checked_names(ByVal list As ListView) As String()

@@ -1929,12 +1929,16 @@ Public Class dbbase
                     ret_text &= "[" & wk_index.I_COLUMN_NAME & "]"
                     ix += 1
                 Else
-                    ' The first non-unique entry closes the key list and the table with "))"
-                    ' before any CREATE INDEX line. This keeps index statements outside the CREATE
-                    ' TABLE text.
-                    If prim_key_sw = True And index_sw = False Then
-                        ret_text &= ")"
-                        ret_text &= ")" & Chr(34)
+                    ' The first non-unique entry closes the key list and the table with "))",
+                    ' or a table without a key with a sql = sql & ")" line, before any CREATE
+                    ' INDEX line. This keeps index statements outside the CREATE TABLE text.
+                    If index_sw = False Then
+                        If prim_key_sw = True Then
+                            ret_text &= ")"
+                            ret_text &= ")" & Chr(34)
+                        Else
+                            ret_text &= vbCrLf & "sql = sql & " & Chr(34) & ")" & Chr(34)
+                        End If
                         ret_text &= vbCrLf
                         index_sw = True
                     End If
@@ -1956,8 +1960,8 @@ Public Class dbbase
                 index_sw = True
             End If
         Else
-            ' With no index entries at all, the table is closed with a single parenthesis.
-            ret_text &= ")"
+            ' With no index entries at all, the table is closed with a sql = sql & ")" line.
+            ret_text &= vbCrLf & "sql = sql & " & Chr(34) & ")" & Chr(34)
         End If
         ret_text &= vbCrLf
         Return ret_text

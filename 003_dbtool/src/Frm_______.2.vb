@@ -1106,9 +1106,13 @@ Module Modデータ構造参照
                     updstr = updstr + "[" + index.I_COLUMN_NAME + "]"
                     pk_columncnt = pk_columncnt + 1
                 Else
-                    If pk_constraints_flag = True And pk_constraints_end_flag = False Then
-                        updstr = updstr + ")"
-                        updstr = updstr + ")" + ControlChars.Quote
+                    If pk_constraints_end_flag = False Then
+                        If pk_constraints_flag = True Then
+                            updstr = updstr + ")"
+                            updstr = updstr + ")" + ControlChars.Quote
+                        Else
+                            updstr = updstr + vbCrLf + "sql = sql & " + ControlChars.Quote + ")" + ControlChars.Quote
+                        End If
                         updstr = updstr + vbCrLf
                         pk_constraints_end_flag = True
                     End If
@@ -1126,7 +1130,7 @@ Module Modデータ構造参照
                 pk_constraints_end_flag = True
             End If
         Else
-            updstr = updstr + ")"
+            updstr = updstr + vbCrLf + "sql = sql & " + ControlChars.Quote + ")" + ControlChars.Quote
         End If
 
         updstr = updstr + vbCrLf

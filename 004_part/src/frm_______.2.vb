@@ -427,10 +427,11 @@ Partial Public Class Frmデータ構造比較
             Call Disp_columns_A()
             Call Disp_SQLstr_A()
             Call Disp_data_A()
-            ' When B is already loaded, B is compared against the new A list and its detail views
-            ' are reset before the A-to-B comparison runs.
+            ' When B is already loaded, B is compared against the new A list, redrawn with its
+            ' marks, and its detail views are reset before the A-to-B comparison runs.
             If (m_tablelist_B.Count > 0) Then
                 Call compare_tablelist_B2A()
+                Call Disp_tables_B()
                 Call Init_table_B()
                 Call Disp_indexes_B()
                 Call Disp_columns_B()
