@@ -9,8 +9,8 @@ Public Class ReferenceTests
         exec(S1, "CREATE TABLE [ref_item] ([id] INT PRIMARY KEY, [name] VARCHAR(50), [price] DECIMAL(10,2), [created] DATETIME, [active] BIT, [data] VARBINARY(16))",
              "CREATE INDEX [IDX_ref_name] ON [ref_item] ([name])",
              "INSERT INTO [ref_item] VALUES (1, 'apple', 1.50, '2024-01-02 03:04:05', 1, 0x0102), (2, NULL, NULL, NULL, NULL, NULL), (3, 'cherry''s', 3.00, '2024-03-01', 0, 0xff)",
-             "CREATE TABLE [ref_line] ([order_no] INT, [line_no] INT, [qty] INT, [note] VARCHAR(100), PRIMARY KEY ([order_no], [line_no]))",
-             "INSERT INTO [ref_line] VALUES (1, 1, 5, 'first'), (1, 2, NULL, NULL), (2, 1, 7, 'x')")
+             "CREATE TABLE [ref_line] ([order_no] INT, [line_no] INT, [shipped] DATETIME, [note] VARCHAR(100), [qty] INT, PRIMARY KEY ([order_no], [line_no]))",
+             "INSERT INTO [ref_line] VALUES (1, 1, '2024-05-01', 'first', 5), (1, 2, NULL, NULL, NULL), (2, 1, NULL, 'x', 7)")
         Dim f As dbtool.Frmデータ構造参照 = mainform
         If Not f.Visible Then f.Show()
         click(f.btn_clear)
@@ -71,10 +71,43 @@ Public Class ReferenceTests
         Assert.Contains("INSERT INTO [ref_item]", f.SQLINSERT.Text)
         Assert.Contains("UPDATE [ref_item] SET", f.SQLUPDATE.Text)
         Assert.Contains(" WHERE [ref_item].[id] = ", f.SQLSELECT.Text)
+        For Each line As String In {"sql = ""SELECT * FROM ref_item "" & where_sql", "oneline.id = Cdec(reader(""id""))", "primary_key.id = Cdec(reader(""id""))",
+                                    "sql &= "") VALUES """, "sql &= "")""" & vbCrLf}
+            Assert.Contains(line, f.structure_str.Text)
+        Next
         Assert.Equal("ref_item", f.main_tab.TabPages(9).Text)
         Assert.Equal({"1", "2", "3"}, column_texts(f.data_list, 1))
         Assert.Equal({"apple", "Null", "cherry's"}, column_texts(f.data_list, 2))
         Assert.Equal({"表示不可", "Null", "表示不可"}, column_texts(f.data_list, 6))
+    End Sub
+
+    <Fact>
+    Public Sub R4_INSERT_UPDATE_SELECTとCREATEの文()
+        Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
+        select_table(f.table_list, "ref_line")
+        Assert.Equal(String.Join(vbCrLf, "sql = ""INSERT INTO [ref_line] """, "sql = sql & ""([order_no]""", "sql = sql & "",[line_no]""", "sql = sql & "",[shipped]""",
+                                 "sql = sql & "",[note]""", "sql = sql & "",[qty])""", "sql = sql & "" VALUES """, "sql = sql & ""("" & oneline.order_no.ToString",
+                                 "sql = sql & "","" & oneline.line_no.ToString", "sql = sql & "",'"" & oneline.shipped.ToString & ""'""",
+                                 "sql = sql & "",'"" & oneline.note & ""'""", "sql = sql & "","" & oneline.qty.ToString & "")""", ""), f.SQLINSERT.Text)
+        Assert.Equal(String.Join(vbCrLf, "sql = ""UPDATE [ref_line] SET""", "sql = sql & "" [order_no] = "" & oneline.order_no.ToString",
+                                 "sql = sql & "",[line_no] = "" & oneline.line_no.ToString", "sql = sql & "",[shipped] = '"" & oneline.shipped.ToString & ""'""",
+                                 "sql = sql & "",[note] = '"" & oneline.note & ""'""", "sql = sql & "",[qty] = "" & oneline.qty.ToString",
+                                 "sql = sql & "" WHERE [ref_line].[order_no] = "" & oneline.order_no.ToString",
+                                 "sql = sql & "" AND [ref_line].[line_no] = "" & oneline.line_no.ToString", ""), f.SQLUPDATE.Text)
+        Assert.Equal(String.Join(vbCrLf, "sql = ""SELECT""", "sql = sql & "" [ref_line].[order_no]""", "sql = sql & "",[ref_line].[line_no]""",
+                                 "sql = sql & "",[ref_line].[shipped]""", "sql = sql & "",[ref_line].[note]""", "sql = sql & "",[ref_line].[qty]""",
+                                 "sql = sql & "" FROM [ref_line]""", "sql = sql & "" WHERE [ref_line].[order_no] = "" & oneline.order_no.ToString",
+                                 "sql = sql & "" AND [ref_line].[line_no] = "" & oneline.line_no.ToString", ""), f.SQLSELECT.Text)
+        ' The CREATE text of a table without an index and of one with only a non-unique index
+        ' recreates the table.
+        exec(S1, "CREATE TABLE [ref_memo] ([id] INT, [memo] TEXT)", "CREATE TABLE [ref_note] ([id] INT, [note] VARCHAR(10))", "CREATE INDEX [IDX_n] ON [ref_note] ([note])")
+        click(f.btn_connect)
+        For Each table As String In {"ref_memo", "ref_note"}
+            select_table(f.table_list, table)
+            exec(S1, "DROP TABLE [" & table & "]")
+            exec(S1, vb_sql(f.SQLCREATE.Text))
+        Next
+        Assert.Equal("note,IDX_note;", query_text(S1, "SELECT COLUMN_NAME, INDEX_NAME FROM INFORMATION_SCHEMA.STATISTICS WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = 'ref_note'"))
     End Sub
 
     <Fact>
@@ -85,12 +118,6 @@ Public Class ReferenceTests
         enter_text(f.SQLWHERE, "[order_no] = 1")
         click(f.btn_検索)
         Assert.Equal({"1", "2"}, column_texts(f.data_list, 2))
-        ' The next table shows its own first rows, without the WHERE text typed for this one.
-        f.main_tab.SelectedIndex = 1
-        select_table(f.table_list, "ref_item")
-        Assert.Equal({"1", "2", "3"}, column_texts(f.data_list, 1))
-        Assert.Equal("", f.SQLWHERE.Text)
-        select_table(f.table_list, "ref_line")
         ' The ORDER BY follows the key of two columns.
         Assert.Equal(" WHERE [qty] > 0 ORDER BY [order_no],[line_no]", where_orderby(f, "[qty] > 0"))
     End Sub
@@ -144,6 +171,12 @@ Public Class ReferenceTests
         answer_dialogs(Sub() click(f.btn_削除))
         Assert.Equal(1L, scalar(S1, "SELECT COUNT(*) FROM [ref_line]"))
         Assert.Equal(0, f.data_list.Items.Count)
+        ' The deletion refilled the table list, so a click on the next table selects it alone:
+        ' it shows its own first rows, without the WHERE text typed for this one.
+        select_table(f.table_list, "ref_item")
+        Assert.Equal({"1", "2", "3"}, column_texts(f.data_list, 1))
+        Assert.Equal("", f.SQLWHERE.Text)
+        select_table(f.table_list, "ref_line")
         ' Any change of the WHERE text takes the permission back.
         f.SQLWHERE.Text = "[order_no] = 2"
         Application.DoEvents()

@@ -512,7 +512,7 @@ Module Modデータ構造参照
         updstr = updstr + "If DBbase.DBopen(dbcn, connectstring) = true Then"
         updstr = updstr + vbCrLf
         updstr = updstr + Space(12)
-        updstr = updstr + "sql = " + ControlChars.Quote + "SELECT TOP * FROM " + m_tablename + " " + ControlChars.Quote + " & where_sql"
+        updstr = updstr + "sql = " + ControlChars.Quote + "SELECT * FROM " + m_tablename + " " + ControlChars.Quote + " & where_sql"
         updstr = updstr + vbCrLf
         updstr = updstr + Space(12)
         updstr = updstr + "reader = DBbase.DBread(dbcn, sql)"
@@ -595,20 +595,20 @@ Module Modデータ構造参照
                 column = m_columnlist(i1)
                 DTYPE = dblib.dbbase.get_data_type(column.C_FRAMEWORK_TYPE)
                 updstr = updstr + Space(8)
-                updstr = updstr + column.C_COLUMN_NAME
+                updstr = updstr + "oneline." + column.C_COLUMN_NAME
                 updstr = updstr + " = "
                 If DTYPE.type_class = 1 Then
-                    updstr = updstr + "Cdec(reader(" + column.C_COLUMN_NAME + "))"
+                    updstr = updstr + "Cdec(reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + "))"
                 ElseIf DTYPE.type_class = 2 Then
-                    updstr = updstr + "Cbool(reader(" + column.C_COLUMN_NAME + "))"
+                    updstr = updstr + "Cbool(reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + "))"
                 ElseIf DTYPE.type_class = 3 Then
-                    updstr = updstr + "Cdate(reader(" + column.C_COLUMN_NAME + "))"
+                    updstr = updstr + "Cdate(reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + "))"
                 ElseIf DTYPE.type_class = 4 Then
-                    updstr = updstr + "Cstr(reader(" + column.C_COLUMN_NAME + "))"
+                    updstr = updstr + "Cstr(reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + "))"
                 ElseIf DTYPE.type_class = 5 Then
-                    updstr = updstr + "reader(" + column.C_COLUMN_NAME + ")"
+                    updstr = updstr + "reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + ")"
                 Else
-                    updstr = updstr + "reader(" + column.C_COLUMN_NAME + ")"
+                    updstr = updstr + "reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + ")"
                 End If
                 updstr = updstr + vbCrLf
             Next
@@ -649,17 +649,17 @@ Module Modデータ構造参照
                     updstr = updstr + index.I_COLUMN_NAME
                     updstr = updstr + " = "
                     If DTYPE.type_class = 1 Then
-                        updstr = updstr + "Cdec(reader(" + column.C_COLUMN_NAME + "))"
+                        updstr = updstr + "Cdec(reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + "))"
                     ElseIf DTYPE.type_class = 2 Then
-                        updstr = updstr + "Cbool(reader(" + column.C_COLUMN_NAME + "))"
+                        updstr = updstr + "Cbool(reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + "))"
                     ElseIf DTYPE.type_class = 3 Then
-                        updstr = updstr + "Cdate(reader(" + column.C_COLUMN_NAME + "))"
+                        updstr = updstr + "Cdate(reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + "))"
                     ElseIf DTYPE.type_class = 4 Then
-                        updstr = updstr + "Cstr(reader(" + column.C_COLUMN_NAME + "))"
+                        updstr = updstr + "Cstr(reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + "))"
                     ElseIf DTYPE.type_class = 5 Then
-                        updstr = updstr + "reader(" + column.C_COLUMN_NAME + ")"
+                        updstr = updstr + "reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + ")"
                     Else
-                        updstr = updstr + "reader(" + column.C_COLUMN_NAME + ")"
+                        updstr = updstr + "reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + ")"
                     End If
                     pkcolumnindex = pkcolumnindex + 1
                 End If
@@ -748,7 +748,7 @@ Module Modデータ構造参照
                 updstr = updstr + vbCrLf
             Next
             updstr = updstr + Space(12)
-            updstr = updstr + "sql &= " + ControlChars.Quote + ") VALUE " + ControlChars.Quote
+            updstr = updstr + "sql &= " + ControlChars.Quote + ") VALUES " + ControlChars.Quote
             updstr = updstr + vbCrLf
             For i1 = 0 To m_columnlist.Count - 1
                 If i1 = 0 Then
@@ -782,7 +782,7 @@ Module Modデータ構造参照
                 updstr = updstr + vbCrLf
             Next
             updstr = updstr + Space(12)
-            updstr = updstr + "sql &= " + ControlChars.Quote + ")"
+            updstr = updstr + "sql &= " + ControlChars.Quote + ")" + ControlChars.Quote
             updstr = updstr + vbCrLf
         End If
 
@@ -1188,22 +1188,22 @@ Module Modデータ構造参照
                         updstr = updstr + "oneline." + column.C_COLUMN_NAME
                         updstr = updstr + ".ToString"
                         If i1 = (m_columnlist.Count - 1) Then
-                            updstr = updstr + ")"
+                            updstr = updstr + " & " + ControlChars.Quote + ")" + ControlChars.Quote
                         End If
                     ElseIf DBd_type.type_class = 2 Then
                         updstr = updstr + ControlChars.Quote + " & "
                         updstr = updstr + "oneline." + column.C_COLUMN_NAME
                         updstr = updstr + ".ToString"
                         If i1 = (m_columnlist.Count - 1) Then
-                            updstr = updstr + ")"
+                            updstr = updstr + " & " + ControlChars.Quote + ")" + ControlChars.Quote
                         End If
                     ElseIf DBd_type.type_class = 3 Then
                         updstr = updstr + "'" + ControlChars.Quote + " & "
                         updstr = updstr + "oneline." + column.C_COLUMN_NAME
                         If i1 = (m_columnlist.Count - 1) Then
-                            updstr = updstr + " & " + ControlChars.Quote + ".ToString')" + ControlChars.Quote
+                            updstr = updstr + ".ToString & " + ControlChars.Quote + "')" + ControlChars.Quote
                         Else
-                            updstr = updstr + " & " + ControlChars.Quote + ".ToString'" + ControlChars.Quote
+                            updstr = updstr + ".ToString & " + ControlChars.Quote + "'" + ControlChars.Quote
                         End If
                     ElseIf DBd_type.type_class = 4 Then
                         updstr = updstr + "'" + ControlChars.Quote + " & "
@@ -1218,7 +1218,7 @@ Module Modデータ構造参照
                         updstr = updstr + "oneline." + column.C_COLUMN_NAME
                         updstr = updstr + ".ToString"
                         If i1 = (m_columnlist.Count - 1) Then
-                            updstr = updstr + ")"
+                            updstr = updstr + " & " + ControlChars.Quote + ")" + ControlChars.Quote
                         End If
                     End If
                 End If
@@ -1266,7 +1266,7 @@ Module Modデータ構造参照
                     ElseIf DBd_type.type_class = 3 Then
                         updstr = updstr + "'" + ControlChars.Quote + " & "
                         updstr = updstr + "oneline." + column.C_COLUMN_NAME
-                        updstr = updstr + " & " + ControlChars.Quote + ".ToString" + "'" + ControlChars.Quote
+                        updstr = updstr + ".ToString & " + ControlChars.Quote + "'" + ControlChars.Quote
                     ElseIf DBd_type.type_class = 4 Then
                         updstr = updstr + "'" + ControlChars.Quote + " & "
                         updstr = updstr + "oneline." + column.C_COLUMN_NAME
@@ -1314,7 +1314,7 @@ Module Modデータ構造参照
                         ElseIf DBd_type.type_class = 3 Then
                             updstr = updstr + "'" + ControlChars.Quote + " & "
                             updstr = updstr + "oneline." + column.C_COLUMN_NAME
-                            updstr = updstr + " & " + ControlChars.Quote + ".ToString" + "'" + ControlChars.Quote
+                            updstr = updstr + ".ToString & " + ControlChars.Quote + "'" + ControlChars.Quote
                         ElseIf DBd_type.type_class = 4 Then
                             updstr = updstr + "'" + ControlChars.Quote + " & "
                             updstr = updstr + "oneline." + column.C_COLUMN_NAME
@@ -1399,7 +1399,7 @@ Module Modデータ構造参照
                         ElseIf DBd_type.type_class = 3 Then
                             updstr = updstr + "'" + ControlChars.Quote + " & "
                             updstr = updstr + "oneline." + column.C_COLUMN_NAME
-                            updstr = updstr + " & " + ControlChars.Quote + ".ToString" + "'" + ControlChars.Quote
+                            updstr = updstr + ".ToString & " + ControlChars.Quote + "'" + ControlChars.Quote
                         ElseIf DBd_type.type_class = 4 Then
                             updstr = updstr + "'" + ControlChars.Quote + " & "
                             updstr = updstr + "oneline." + column.C_COLUMN_NAME

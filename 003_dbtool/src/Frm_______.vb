@@ -593,6 +593,8 @@ Public Class Frmデータ構造参照
         Call Disp_columns()
         Call Disp_SQLstr()
         m_data.Init()
+        ' Disp_data reads the WHERE box, so it is cleared with the stored WHERE.
+        SQLWHERE.Text = m_data.SQLWHERE
         ' The default CSV path is <cur_path>\<table>.csv.
         m_data.Filepath = cur_path + "\" + m_tablename + ".csv"
         ' Disp_data runs before Disp_data_conditions so the button rules see the new row count.
