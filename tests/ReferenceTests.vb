@@ -222,6 +222,25 @@ Public Class ReferenceTests
     End Sub
 
     <Fact>
+    Public Sub R11_見出しで並べ替え_再表示でも行が揃う()
+        Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
+        exec(S1, "INSERT INTO [ref_item] VALUES (4, 'd', 1, NULL, 1, NULL)")
+        raise(f.table_list, "OnColumnClick", New ColumnClickEventArgs(6))
+        click(f.btn_connect)
+        Assert.Equal({"ref_line", "ref_item"}, column_texts(f.table_list, 3))
+        Assert.Equal({"0000000003", "0000000004"}, column_texts(f.table_list, 6))
+        select_table(f.table_list, "ref_line")
+        raise(f.data_list, "OnColumnClick", New ColumnClickEventArgs(5))
+        click(f.btn_検索)
+        Assert.Equal({"5", "7", "Null"}, column_texts(f.data_list, 5))
+        Assert.Equal({"1", "2", "1"}, column_texts(f.data_list, 1))
+        raise(f.data_list, "OnColumnClick", New ColumnClickEventArgs(5))
+        Assert.Equal({"Null", "7", "5"}, column_texts(f.data_list, 5))
+        raise(f.data_list, "OnColumnClick", New ColumnClickEventArgs(0))
+        raise(f.table_list, "OnColumnClick", New ColumnClickEventArgs(0))
+    End Sub
+
+    <Fact>
     Public Sub R13_クリアで定義を戻し_終了で閉じる()
         Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
         select_table(f.table_list, "ref_item")

@@ -700,6 +700,13 @@ Partial Public Class frmデータ構造移行
     End Sub
 #End Region
 
+#Region " Data A"
+    Private Sub data_list_A_ColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs) Handles data_list_A.ColumnClick
+        data_A_listViewItemSorter.Column = e.Column
+        data_list_A.Sort()
+    End Sub
+#End Region
+
     ' ------  Table & Index  A ------------------------------
     Private Sub Disp_tables_A()
         m_Scrn_status.displaying = True
@@ -707,22 +714,23 @@ Partial Public Class frmデータ構造移行
         table_list_A.Items.Clear()
         If m_tablelist_A.Count > 0 Then
             Dim wktable As DB_table
-            ' Items is cleared first, so Items.Item(i) is the item just added for list entry i.
+            ' Each item is added with all its cells, so a sorted list places it by its whole row.
             For i = 0 To m_tablelist_A.Count - 1
                 wktable = m_tablelist_A.Item(i)
                 ' D3 pads the number, e.g. 7 becomes "007".
-                table_list_A.Items.Add(wktable.T_NO.ToString("D3"))
-                table_list_A.Items.Item(i).SubItems.Add(wktable.T_TABLE_CAT)
-                table_list_A.Items.Item(i).SubItems.Add(wktable.T_TABLE_SCHEM)
-                table_list_A.Items.Item(i).SubItems.Add(wktable.T_TABLE_NAME)
-                table_list_A.Items.Item(i).SubItems.Add(wktable.T_TABLE_TYPE)
-                table_list_A.Items.Item(i).SubItems.Add(wktable.T_REMARKS)
+                Dim newitem As New ListViewItem(wktable.T_NO.ToString("D3"))
+                newitem.SubItems.Add(wktable.T_TABLE_CAT)
+                newitem.SubItems.Add(wktable.T_TABLE_SCHEM)
+                newitem.SubItems.Add(wktable.T_TABLE_NAME)
+                newitem.SubItems.Add(wktable.T_TABLE_TYPE)
+                newitem.SubItems.Add(wktable.T_REMARKS)
                 ' Ten-digit padding, e.g. 1234 becomes "0000001234", so counts below 10^10 keep
                 ' numeric order when compared as text.
-                table_list_A.Items.Item(i).SubItems.Add(wktable.T_linecounts.ToString("0000000000"))
+                newitem.SubItems.Add(wktable.T_linecounts.ToString("0000000000"))
                 ' This raises ItemChecked, and the displaying flag set above makes that handler
                 ' ignore it.
-                table_list_A.Items.Item(i).Checked = wktable.T_checked
+                newitem.Checked = wktable.T_checked
+                table_list_A.Items.Add(newitem)
             Next
         End If
         table_list_A.Enabled = True
@@ -737,13 +745,14 @@ Partial Public Class frmデータ構造移行
             For i = 0 To m_indexlist_A.Count - 1
                 wkindex = m_indexlist_A.Item(i)
                 ' D5 pads the number, e.g. 42 becomes "00042".
-                index_list_A.Items.Add(wkindex.I_NO.ToString("D5"))
-                index_list_A.Items.Item(i).SubItems.Add(wkindex.I_NON_UNIQUE.ToString)
-                index_list_A.Items.Item(i).SubItems.Add(wkindex.I_INDEX_NAME)
-                index_list_A.Items.Item(i).SubItems.Add(wkindex.I_TYPE.ToString)
-                index_list_A.Items.Item(i).SubItems.Add(wkindex.I_ORDINAL_POSITION.ToString)
-                index_list_A.Items.Item(i).SubItems.Add(wkindex.I_COLUMN_NAME)
-                index_list_A.Items.Item(i).SubItems.Add(wkindex.I_ASC_OR_DESC)
+                Dim newitem As New ListViewItem(wkindex.I_NO.ToString("D5"))
+                newitem.SubItems.Add(wkindex.I_NON_UNIQUE.ToString)
+                newitem.SubItems.Add(wkindex.I_INDEX_NAME)
+                newitem.SubItems.Add(wkindex.I_TYPE.ToString)
+                newitem.SubItems.Add(wkindex.I_ORDINAL_POSITION.ToString)
+                newitem.SubItems.Add(wkindex.I_COLUMN_NAME)
+                newitem.SubItems.Add(wkindex.I_ASC_OR_DESC)
+                index_list_A.Items.Add(newitem)
             Next
         End If
         m_Scrn_status.displaying = False

@@ -18,22 +18,23 @@ Partial Public Class frmデータ構造移行
         If m_columnlist_A.Count > 0 Then
             For c As Integer = 0 To m_columnlist_A.Count - 1
                 R = m_columnlist_A.Item(c)
-                column_list_A.Items.Add(R.C_NO.ToString("D5"))
-                column_list_A.Items(c).SubItems.Add(R.C_COLUMN_NAME)
-                column_list_A.Items(c).SubItems.Add(R.C_DATA_TYPE.ToString)
-                column_list_A.Items(c).SubItems.Add(R.C_TYPE_NAME)
-                column_list_A.Items(c).SubItems.Add(R.C_COLUMN_SIZE.ToString)
-                column_list_A.Items(c).SubItems.Add(R.C_BUFFER_LENGTH.ToString)
-                column_list_A.Items(c).SubItems.Add(R.C_DECIMAL_DIGITS.ToString)
-                column_list_A.Items(c).SubItems.Add(R.C_NUM_PREC_RADIX.ToString)
-                column_list_A.Items(c).SubItems.Add(R.C_FRAMEWORK_TYPE)
-                column_list_A.Items(c).SubItems.Add(R.C_NULLABLE.ToString)
-                column_list_A.Items(c).SubItems.Add(R.C_REMARKS)
-                column_list_A.Items(c).SubItems.Add(R.C_COLUMN_DEF)
-                column_list_A.Items(c).SubItems.Add(R.C_SQL_DATA_TYPE.ToString)
-                column_list_A.Items(c).SubItems.Add(R.C_ORDINAL_POSITION.ToString)
-                column_list_A.Items(c).SubItems.Add(R.C_IS_NULLABLE)
-                column_list_A.Items(c).Checked = R.C_checked
+                Dim newitem As New ListViewItem(R.C_NO.ToString("D5"))
+                newitem.SubItems.Add(R.C_COLUMN_NAME)
+                newitem.SubItems.Add(R.C_DATA_TYPE.ToString)
+                newitem.SubItems.Add(R.C_TYPE_NAME)
+                newitem.SubItems.Add(R.C_COLUMN_SIZE.ToString)
+                newitem.SubItems.Add(R.C_BUFFER_LENGTH.ToString)
+                newitem.SubItems.Add(R.C_DECIMAL_DIGITS.ToString)
+                newitem.SubItems.Add(R.C_NUM_PREC_RADIX.ToString)
+                newitem.SubItems.Add(R.C_FRAMEWORK_TYPE)
+                newitem.SubItems.Add(R.C_NULLABLE.ToString)
+                newitem.SubItems.Add(R.C_REMARKS)
+                newitem.SubItems.Add(R.C_COLUMN_DEF)
+                newitem.SubItems.Add(R.C_SQL_DATA_TYPE.ToString)
+                newitem.SubItems.Add(R.C_ORDINAL_POSITION.ToString)
+                newitem.SubItems.Add(R.C_IS_NULLABLE)
+                newitem.Checked = R.C_checked
+                column_list_A.Items.Add(newitem)
             Next
         End If
 
@@ -74,7 +75,7 @@ Partial Public Class frmデータ構造移行
                     Do While dr.Read
                         ' The row number is 1-based and zero-padded to 8 digits, so the first row
                         ' shows "00000001".
-                        data_list_A.Items.Add((count + 1).ToString("D8"))
+                        Dim newitem As New ListViewItem((count + 1).ToString("D8"))
                         For C As Integer = 0 To dr.FieldCount - 1
                             ' Each cell's type is looked up from this table's column list by the
                             ' field name, so the result depends on the column list having been
@@ -94,11 +95,12 @@ Partial Public Class frmデータ構造移行
                                     buf = CStr(dr.GetValue(C).ToString)
                                 End If
                             End If
-                            ' Items(count) is the row just added, because Items was cleared at the
-                            ' start and rows are only appended. Field C goes into subitem C+1
-                            ' because subitem 0 is the row number.
-                            data_list_A.Items(count).SubItems.Add(buf)
+                            ' Field C goes into subitem C+1 because subitem 0 is the row number.
+                            ' The row is added to the list once complete, since a sorted list
+                            ' places a row as it is added.
+                            newitem.SubItems.Add(buf)
                         Next
+                        data_list_A.Items.Add(newitem)
                         count += 1
                     Loop
                     dr.Close()
@@ -448,6 +450,11 @@ Partial Public Class frmデータ構造移行
         column_list_B.Sort()
     End Sub
 
+    Private Sub data_list_B_ColumnClick(sender As Object, e As ColumnClickEventArgs) Handles data_list_B.ColumnClick
+        data_B_listViewItemSorter.Column = e.Column
+        data_list_B.Sort()
+    End Sub
+
     Private Sub Disp_tables_B()
         m_Scrn_status.displaying = True
         table_list_B.Items.Clear()
@@ -458,15 +465,16 @@ Partial Public Class frmデータ構造移行
                 R = m_tablelist_B.Item(c)
                 ' The table number is padded to 3 digits, so text order matches numeric order up
                 ' to 999.
-                table_list_B.Items.Add(R.T_NO.ToString("D3"))
-                table_list_B.Items(c).SubItems.Add(R.T_TABLE_CAT)
-                table_list_B.Items(c).SubItems.Add(R.T_TABLE_SCHEM)
-                table_list_B.Items(c).SubItems.Add(R.T_TABLE_NAME)
-                table_list_B.Items(c).SubItems.Add(R.T_TABLE_TYPE)
-                table_list_B.Items(c).SubItems.Add(R.T_REMARKS)
+                Dim newitem As New ListViewItem(R.T_NO.ToString("D3"))
+                newitem.SubItems.Add(R.T_TABLE_CAT)
+                newitem.SubItems.Add(R.T_TABLE_SCHEM)
+                newitem.SubItems.Add(R.T_TABLE_NAME)
+                newitem.SubItems.Add(R.T_TABLE_TYPE)
+                newitem.SubItems.Add(R.T_REMARKS)
                 ' The line count is padded to 10 digits, so 1234 shows as "0000001234". Text order
                 ' then matches numeric order for counts up to 10 digits.
-                table_list_B.Items(c).SubItems.Add(R.T_linecounts.ToString("0000000000"))
+                newitem.SubItems.Add(R.T_linecounts.ToString("0000000000"))
+                table_list_B.Items.Add(newitem)
             Next
         End If
 
@@ -482,13 +490,14 @@ Partial Public Class frmデータ構造移行
                 R = m_indexlist_B.Item(c)
                 ' The index number is padded to 5 digits, so text order matches numeric order up
                 ' to 99999.
-                index_list_B.Items.Add(R.I_NO.ToString("D5"))
-                index_list_B.Items(c).SubItems.Add(R.I_NON_UNIQUE.ToString)
-                index_list_B.Items(c).SubItems.Add(R.I_INDEX_NAME)
-                index_list_B.Items(c).SubItems.Add(R.I_TYPE.ToString)
-                index_list_B.Items(c).SubItems.Add(R.I_ORDINAL_POSITION.ToString)
-                index_list_B.Items(c).SubItems.Add(R.I_COLUMN_NAME)
-                index_list_B.Items(c).SubItems.Add(R.I_ASC_OR_DESC)
+                Dim newitem As New ListViewItem(R.I_NO.ToString("D5"))
+                newitem.SubItems.Add(R.I_NON_UNIQUE.ToString)
+                newitem.SubItems.Add(R.I_INDEX_NAME)
+                newitem.SubItems.Add(R.I_TYPE.ToString)
+                newitem.SubItems.Add(R.I_ORDINAL_POSITION.ToString)
+                newitem.SubItems.Add(R.I_COLUMN_NAME)
+                newitem.SubItems.Add(R.I_ASC_OR_DESC)
+                index_list_B.Items.Add(newitem)
             Next
         End If
 
@@ -503,24 +512,25 @@ Partial Public Class frmデータ構造移行
         If m_columnlist_B.Count > 0 Then
             For c As Integer = 0 To m_columnlist_B.Count - 1
                 R = m_columnlist_B.Item(c)
-                column_list_B.Items.Add(R.C_NO.ToString("D5"))
-                column_list_B.Items(c).SubItems.Add(R.C_COLUMN_NAME)
-                column_list_B.Items(c).SubItems.Add(R.C_DATA_TYPE.ToString)
-                column_list_B.Items(c).SubItems.Add(R.C_TYPE_NAME)
-                column_list_B.Items(c).SubItems.Add(R.C_COLUMN_SIZE.ToString)
-                column_list_B.Items(c).SubItems.Add(R.C_BUFFER_LENGTH.ToString)
-                column_list_B.Items(c).SubItems.Add(R.C_DECIMAL_DIGITS.ToString)
-                column_list_B.Items(c).SubItems.Add(R.C_NUM_PREC_RADIX.ToString)
-                column_list_B.Items(c).SubItems.Add(R.C_FRAMEWORK_TYPE)
-                column_list_B.Items(c).SubItems.Add(R.C_NULLABLE.ToString)
-                column_list_B.Items(c).SubItems.Add(R.C_REMARKS)
-                column_list_B.Items(c).SubItems.Add(R.C_COLUMN_DEF)
-                column_list_B.Items(c).SubItems.Add(R.C_SQL_DATA_TYPE.ToString)
-                column_list_B.Items(c).SubItems.Add(R.C_ORDINAL_POSITION.ToString)
-                column_list_B.Items(c).SubItems.Add(R.C_IS_NULLABLE)
-                ' Checked is set only after every subitem exists, because
+                Dim newitem As New ListViewItem(R.C_NO.ToString("D5"))
+                newitem.SubItems.Add(R.C_COLUMN_NAME)
+                newitem.SubItems.Add(R.C_DATA_TYPE.ToString)
+                newitem.SubItems.Add(R.C_TYPE_NAME)
+                newitem.SubItems.Add(R.C_COLUMN_SIZE.ToString)
+                newitem.SubItems.Add(R.C_BUFFER_LENGTH.ToString)
+                newitem.SubItems.Add(R.C_DECIMAL_DIGITS.ToString)
+                newitem.SubItems.Add(R.C_NUM_PREC_RADIX.ToString)
+                newitem.SubItems.Add(R.C_FRAMEWORK_TYPE)
+                newitem.SubItems.Add(R.C_NULLABLE.ToString)
+                newitem.SubItems.Add(R.C_REMARKS)
+                newitem.SubItems.Add(R.C_COLUMN_DEF)
+                newitem.SubItems.Add(R.C_SQL_DATA_TYPE.ToString)
+                newitem.SubItems.Add(R.C_ORDINAL_POSITION.ToString)
+                newitem.SubItems.Add(R.C_IS_NULLABLE)
+                ' The item is added complete, with Checked set, because
                 ' column_list_B_ItemChecked reads SubItems(1) to find the column by name.
-                column_list_B.Items(c).Checked = R.C_checked
+                newitem.Checked = R.C_checked
+                column_list_B.Items.Add(newitem)
             Next
         End If
 
@@ -558,7 +568,7 @@ Partial Public Class frmデータ構造移行
                     ' データをListボックスに設定
                     Dim count As Integer = 0
                     Do While dr.Read
-                        data_list_B.Items.Add((count + 1).ToString("D8"))
+                        Dim newitem As New ListViewItem((count + 1).ToString("D8"))
                         For C As Integer = 0 To dr.FieldCount - 1
                             R = get_column_B(dr.GetName(C))
                             D = get_DB_データ型(m_DB_B.database, R.C_TYPE_NAME)
@@ -571,8 +581,9 @@ Partial Public Class frmデータ構造移行
                                     buf = CStr(dr.GetValue(C).ToString)
                                 End If
                             End If
-                            data_list_B.Items(count).SubItems.Add(buf)
+                            newitem.SubItems.Add(buf)
                         Next
+                        data_list_B.Items.Add(newitem)
                         count += 1
                     Loop
                     dr.Close()

@@ -1051,21 +1051,22 @@ Public Class Frmデータ構造参照
         '
         m_Scrn_status.displaying = True
         table_list.Items.Clear()
-        ' Item i is built in step with m_tablelist(i) after Clear. Handlers that read SubItems
-        ' rely on this row order until the list is sorted.
+        ' Each item is added with all its cells, so a list sorted by a header click places it
+        ' by its whole row. Handlers find rows by the TABLE_NAME in SubItems(3), not by position.
         If m_tablelist.Count > 0 Then
             For i As Integer = 0 To m_tablelist.Count - 1
                 targettable = m_tablelist(i)
-                table_list.Items.Add(targettable.T_NO.ToString("D5"))
-                table_list.Items(i).SubItems.Add(targettable.T_TABLE_CAT)
-                table_list.Items(i).SubItems.Add(targettable.T_TABLE_SCHEM)
-                table_list.Items(i).SubItems.Add(targettable.T_TABLE_NAME)
-                table_list.Items(i).SubItems.Add(targettable.T_TABLE_TYPE)
-                table_list.Items(i).SubItems.Add(targettable.T_REMARKS)
+                Dim newitem As New ListViewItem(targettable.T_NO.ToString("D5"))
+                newitem.SubItems.Add(targettable.T_TABLE_CAT)
+                newitem.SubItems.Add(targettable.T_TABLE_SCHEM)
+                newitem.SubItems.Add(targettable.T_TABLE_NAME)
+                newitem.SubItems.Add(targettable.T_TABLE_TYPE)
+                newitem.SubItems.Add(targettable.T_REMARKS)
                 ' The line count is padded to 10 digits, e.g. 42 -> "0000000042", so text sorting
                 ' orders it numerically.
-                table_list.Items(i).SubItems.Add(targettable.T_linecounts.ToString("0000000000"))
-                table_list.Items(i).Checked = targettable.T_checked
+                newitem.SubItems.Add(targettable.T_linecounts.ToString("0000000000"))
+                newitem.Checked = targettable.T_checked
+                table_list.Items.Add(newitem)
             Next
         End If
         m_Scrn_status.displaying = False
@@ -1078,13 +1079,14 @@ Public Class Frmデータ構造参照
         If m_indexlist.Count > 0 Then
             For i As Integer = 0 To m_indexlist.Count - 1
                 targetindex = m_indexlist(i)
-                index_list.Items.Add(targetindex.I_NO.ToString("D5"))
-                index_list.Items(i).SubItems.Add(targetindex.I_NON_UNIQUE.ToString)
-                index_list.Items(i).SubItems.Add(targetindex.I_INDEX_NAME)
-                index_list.Items(i).SubItems.Add(targetindex.I_TYPE.ToString)
-                index_list.Items(i).SubItems.Add(targetindex.I_ORDINAL_POSITION.ToString)
-                index_list.Items(i).SubItems.Add(targetindex.I_COLUMN_NAME)
-                index_list.Items(i).SubItems.Add(targetindex.I_ASC_OR_DESC)
+                Dim newitem As New ListViewItem(targetindex.I_NO.ToString("D5"))
+                newitem.SubItems.Add(targetindex.I_NON_UNIQUE.ToString)
+                newitem.SubItems.Add(targetindex.I_INDEX_NAME)
+                newitem.SubItems.Add(targetindex.I_TYPE.ToString)
+                newitem.SubItems.Add(targetindex.I_ORDINAL_POSITION.ToString)
+                newitem.SubItems.Add(targetindex.I_COLUMN_NAME)
+                newitem.SubItems.Add(targetindex.I_ASC_OR_DESC)
+                index_list.Items.Add(newitem)
             Next
         End If
     End Sub
@@ -1096,21 +1098,22 @@ Public Class Frmデータ構造参照
         If m_columnlist.Count > 0 Then
             For i As Integer = 0 To m_columnlist.Count - 1
                 targetcolumn = m_columnlist(i)
-                column_list.Items.Add(targetcolumn.C_NO.ToString("D5"))
-                column_list.Items(i).SubItems.Add(targetcolumn.C_COLUMN_NAME)
-                column_list.Items(i).SubItems.Add(targetcolumn.C_DATA_TYPE.ToString)
-                column_list.Items(i).SubItems.Add(targetcolumn.C_TYPE_NAME)
-                column_list.Items(i).SubItems.Add(targetcolumn.C_COLUMN_SIZE.ToString)
-                column_list.Items(i).SubItems.Add(targetcolumn.C_BUFFER_LENGTH.ToString)
-                column_list.Items(i).SubItems.Add(targetcolumn.C_DECIMAL_DIGITS.ToString)
-                column_list.Items(i).SubItems.Add(targetcolumn.C_NUM_PREC_RADIX.ToString)
-                column_list.Items(i).SubItems.Add(targetcolumn.C_FRAMEWORK_TYPE)
-                column_list.Items(i).SubItems.Add(targetcolumn.C_NULLABLE.ToString)
-                column_list.Items(i).SubItems.Add(targetcolumn.C_REMARKS)
-                column_list.Items(i).SubItems.Add(targetcolumn.C_COLUMN_DEF)
-                column_list.Items(i).SubItems.Add(targetcolumn.C_SQL_DATA_TYPE.ToString)
-                column_list.Items(i).SubItems.Add(targetcolumn.C_ORDINAL_POSITION.ToString)
-                column_list.Items(i).SubItems.Add(targetcolumn.C_IS_NULLABLE)
+                Dim newitem As New ListViewItem(targetcolumn.C_NO.ToString("D5"))
+                newitem.SubItems.Add(targetcolumn.C_COLUMN_NAME)
+                newitem.SubItems.Add(targetcolumn.C_DATA_TYPE.ToString)
+                newitem.SubItems.Add(targetcolumn.C_TYPE_NAME)
+                newitem.SubItems.Add(targetcolumn.C_COLUMN_SIZE.ToString)
+                newitem.SubItems.Add(targetcolumn.C_BUFFER_LENGTH.ToString)
+                newitem.SubItems.Add(targetcolumn.C_DECIMAL_DIGITS.ToString)
+                newitem.SubItems.Add(targetcolumn.C_NUM_PREC_RADIX.ToString)
+                newitem.SubItems.Add(targetcolumn.C_FRAMEWORK_TYPE)
+                newitem.SubItems.Add(targetcolumn.C_NULLABLE.ToString)
+                newitem.SubItems.Add(targetcolumn.C_REMARKS)
+                newitem.SubItems.Add(targetcolumn.C_COLUMN_DEF)
+                newitem.SubItems.Add(targetcolumn.C_SQL_DATA_TYPE.ToString)
+                newitem.SubItems.Add(targetcolumn.C_ORDINAL_POSITION.ToString)
+                newitem.SubItems.Add(targetcolumn.C_IS_NULLABLE)
+                column_list.Items.Add(newitem)
             Next
         End If
         '
@@ -1162,9 +1165,9 @@ Public Class Frmデータ構造参照
                     End If
                     ii = 0
                     While datareader.Read()
-                        ' Items(ii) addresses the row just added. This relies on Items.Clear above
-                        ' leaving the list empty.
-                        data_list.Items.Add((ii + 1).ToString("D8"))
+                        ' The row is added to the list once all its cells are written, since a
+                        ' sorted list places a row as it is added.
+                        Dim newitem As New ListViewItem((ii + 1).ToString("D8"))
                         For i = 0 To datareader.FieldCount - 1
                             targetcolumn = get_column(datareader.GetName(i))
                             targettype = get_DB_データ型(m_DB.database, targetcolumn.C_TYPE_NAME)
@@ -1177,8 +1180,9 @@ Public Class Frmデータ構造参照
                             Else
                                 strdata = datareader.GetValue(i).ToString
                             End If
-                            data_list.Items(ii).SubItems.Add(strdata)
+                            newitem.SubItems.Add(strdata)
                         Next
+                        data_list.Items.Add(newitem)
                         ii = ii + 1
                     End While
                     datareader.Close()

@@ -278,6 +278,11 @@ Partial Public Class Frmデータ構造比較
         column_list_B.Sort()
     End Sub
 
+    Private Sub data_list_B_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles data_list_B.ColumnClick
+        data_B_listViewItemSorter.Column = e.Column
+        data_list_B.Sort()
+    End Sub
+
     Private Sub Disp_tables_B()
         Dim tbl As dblib.dbbase.DB_table
         Dim idx As Integer
@@ -287,17 +292,19 @@ Partial Public Class Frmデータ構造比較
                 tbl = m_tablelist_B(idx)
                 ' Zero-padding keeps text order equal to number order, e.g. 7 becomes "007". This
                 ' holds up to 999 tables.
-                table_list_B.Items.Add(tbl.T_NO.ToString("D3"))
-                ' Items(idx) is the item just added, because the list was cleared first.
-                table_list_B.Items(idx).SubItems.Add(tbl.T_TABLE_CAT)
-                table_list_B.Items(idx).SubItems.Add(tbl.T_TABLE_SCHEM)
-                table_list_B.Items(idx).SubItems.Add(tbl.T_TABLE_NAME)
-                table_list_B.Items(idx).SubItems.Add(tbl.T_TABLE_TYPE)
-                table_list_B.Items(idx).SubItems.Add(tbl.T_REMARKS)
+                Dim newitem As New ListViewItem(tbl.T_NO.ToString("D3"))
+                ' The item is added once all its cells are written, so a sorted list places it
+                ' by its whole row.
+                newitem.SubItems.Add(tbl.T_TABLE_CAT)
+                newitem.SubItems.Add(tbl.T_TABLE_SCHEM)
+                newitem.SubItems.Add(tbl.T_TABLE_NAME)
+                newitem.SubItems.Add(tbl.T_TABLE_TYPE)
+                newitem.SubItems.Add(tbl.T_REMARKS)
                 ' Row counts are padded to 10 digits, e.g. 1234 becomes "0000001234", so sorting
                 ' on this column orders by size.
-                table_list_B.Items(idx).SubItems.Add(tbl.T_linecounts.ToString("0000000000"))
-                table_list_B.Items(idx).Checked = tbl.T_checked
+                newitem.SubItems.Add(tbl.T_linecounts.ToString("0000000000"))
+                newitem.Checked = tbl.T_checked
+                table_list_B.Items.Add(newitem)
             Next
         End If
     End Sub
@@ -308,13 +315,14 @@ Partial Public Class Frmデータ構造比較
         If m_indexlist_B.Count > 0 Then
             For idx = 0 To m_indexlist_B.Count - 1
                 ind = m_indexlist_B(idx)
-                index_list_B.Items.Add(ind.I_NO.ToString("D5"))
-                index_list_B.Items(idx).SubItems.Add(ind.I_NON_UNIQUE.ToString())
-                index_list_B.Items(idx).SubItems.Add(ind.I_INDEX_NAME)
-                index_list_B.Items(idx).SubItems.Add(ind.I_TYPE.ToString())
-                index_list_B.Items(idx).SubItems.Add(ind.I_ORDINAL_POSITION.ToString())
-                index_list_B.Items(idx).SubItems.Add(ind.I_COLUMN_NAME)
-                index_list_B.Items(idx).SubItems.Add(ind.I_ASC_OR_DESC)
+                Dim newitem As New ListViewItem(ind.I_NO.ToString("D5"))
+                newitem.SubItems.Add(ind.I_NON_UNIQUE.ToString())
+                newitem.SubItems.Add(ind.I_INDEX_NAME)
+                newitem.SubItems.Add(ind.I_TYPE.ToString())
+                newitem.SubItems.Add(ind.I_ORDINAL_POSITION.ToString())
+                newitem.SubItems.Add(ind.I_COLUMN_NAME)
+                newitem.SubItems.Add(ind.I_ASC_OR_DESC)
+                index_list_B.Items.Add(newitem)
             Next
         End If
     End Sub
@@ -325,24 +333,25 @@ Partial Public Class Frmデータ構造比較
         If m_columnlist_B.Count > 0 Then
             For idx = 0 To m_columnlist_B.Count - 1
                 col = m_columnlist_B(idx)
-                column_list_B.Items.Add(col.C_NO.ToString("D5"))
-                column_list_B.Items(idx).SubItems.Add(col.C_COLUMN_NAME)
-                column_list_B.Items(idx).SubItems.Add(col.C_DATA_TYPE.ToString())
-                column_list_B.Items(idx).SubItems.Add(col.C_TYPE_NAME)
-                column_list_B.Items(idx).SubItems.Add(col.C_COLUMN_SIZE.ToString())
-                column_list_B.Items(idx).SubItems.Add(col.C_BUFFER_LENGTH.ToString())
-                column_list_B.Items(idx).SubItems.Add(col.C_DECIMAL_DIGITS.ToString())
-                column_list_B.Items(idx).SubItems.Add(col.C_NUM_PREC_RADIX.ToString())
-                column_list_B.Items(idx).SubItems.Add(col.C_FRAMEWORK_TYPE)
-                column_list_B.Items(idx).SubItems.Add(col.C_NULLABLE.ToString())
-                column_list_B.Items(idx).SubItems.Add(col.C_REMARKS)
-                column_list_B.Items(idx).SubItems.Add(col.C_COLUMN_DEF)
-                column_list_B.Items(idx).SubItems.Add(col.C_SQL_DATA_TYPE.ToString())
-                column_list_B.Items(idx).SubItems.Add(col.C_ORDINAL_POSITION.ToString())
-                column_list_B.Items(idx).SubItems.Add(col.C_IS_NULLABLE)
-                ' Checked is set last because it raises ItemChecked, and that handler reads
+                Dim newitem As New ListViewItem(col.C_NO.ToString("D5"))
+                newitem.SubItems.Add(col.C_COLUMN_NAME)
+                newitem.SubItems.Add(col.C_DATA_TYPE.ToString())
+                newitem.SubItems.Add(col.C_TYPE_NAME)
+                newitem.SubItems.Add(col.C_COLUMN_SIZE.ToString())
+                newitem.SubItems.Add(col.C_BUFFER_LENGTH.ToString())
+                newitem.SubItems.Add(col.C_DECIMAL_DIGITS.ToString())
+                newitem.SubItems.Add(col.C_NUM_PREC_RADIX.ToString())
+                newitem.SubItems.Add(col.C_FRAMEWORK_TYPE)
+                newitem.SubItems.Add(col.C_NULLABLE.ToString())
+                newitem.SubItems.Add(col.C_REMARKS)
+                newitem.SubItems.Add(col.C_COLUMN_DEF)
+                newitem.SubItems.Add(col.C_SQL_DATA_TYPE.ToString())
+                newitem.SubItems.Add(col.C_ORDINAL_POSITION.ToString())
+                newitem.SubItems.Add(col.C_IS_NULLABLE)
+                ' The item is added complete, with Checked set, because ItemChecked reads
                 ' SubItems(1). The subitem must already exist at that point.
-                column_list_B.Items(idx).Checked = col.C_checked
+                newitem.Checked = col.C_checked
+                column_list_B.Items.Add(newitem)
             Next
         End If
     End Sub
@@ -387,7 +396,7 @@ Partial Public Class Frmデータ構造比較
                 End If
                 ridx = 0
                 While dr.Read()
-                    data_list_B.Items.Add((ridx + 1).ToString("D8"))
+                    Dim newitem As New ListViewItem((ridx + 1).ToString("D8"))
                     For fidx = 0 To dr.FieldCount - 1
                         ' Each field's type is looked up through its column definition for every
                         ' row. All rows of a large table repeat this work.
@@ -406,8 +415,9 @@ Partial Public Class Frmデータ構造比較
                                 disp_data = dr.GetValue(fidx).ToString
                             End If
                         End If
-                        data_list_B.Items(ridx).SubItems.Add(disp_data)
+                        newitem.SubItems.Add(disp_data)
                     Next
+                    data_list_B.Items.Add(newitem)
                     ridx += 1
                 End While
                 dr.Close()

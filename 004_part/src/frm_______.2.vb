@@ -561,11 +561,19 @@ Partial Public Class Frmデータ構造比較
         column_list_A.Sort()
     End Sub
 #End Region
+#Region "データタブデータリストのイベント処理"
+    Private Sub data_list_A_ColumnClick(sender As Object, e As ColumnClickEventArgs) _
+                                             Handles data_list_A.ColumnClick
+        data_A_listViewItemSorter.Column = e.Column
+        data_list_A.Sort()
+    End Sub
+#End Region
 #Region "データタブテーブルリストの表示"
     Private Sub Disp_tables_A()
         Dim table As DB_table
         Dim i As Integer
-        ' The list is cleared first so that Items(i) is the item added in the same pass.
+        ' Each item is added once all its cells are written, so a sorted list places it by its
+        ' whole row.
         table_list_A.Items.Clear()
         If (m_tablelist_A.Count > 0) Then
             For i = 0 To m_tablelist_A.Count - 1
@@ -573,16 +581,17 @@ Partial Public Class Frmデータ構造比較
                 ' T_NO prints as three digits, e.g. 7 gives "007". The line count prints as ten,
                 ' e.g. 1234 gives "0000001234", so a text comparison follows numeric order. Larger
                 ' values print more digits.
-                table_list_A.Items.Add(table.T_NO.ToString("D3"))
-                table_list_A.Items(i).SubItems.Add(table.T_TABLE_CAT)
-                table_list_A.Items(i).SubItems.Add(table.T_TABLE_SCHEM)
-                table_list_A.Items(i).SubItems.Add(table.T_TABLE_NAME)
-                table_list_A.Items(i).SubItems.Add(table.T_TABLE_TYPE)
-                table_list_A.Items(i).SubItems.Add(table.T_REMARKS)
-                table_list_A.Items(i).SubItems.Add(table.T_linecounts.ToString("0000000000"))
-                ' Checked is set last because checking an item runs table_list_A_ItemChecked,
-                ' which reads SubItems(3).
-                table_list_A.Items(i).Checked = table.T_checked
+                Dim newitem As New ListViewItem(table.T_NO.ToString("D3"))
+                newitem.SubItems.Add(table.T_TABLE_CAT)
+                newitem.SubItems.Add(table.T_TABLE_SCHEM)
+                newitem.SubItems.Add(table.T_TABLE_NAME)
+                newitem.SubItems.Add(table.T_TABLE_TYPE)
+                newitem.SubItems.Add(table.T_REMARKS)
+                newitem.SubItems.Add(table.T_linecounts.ToString("0000000000"))
+                ' The item is added complete, with Checked set, because checking an item runs
+                ' table_list_A_ItemChecked, which reads SubItems(3).
+                newitem.Checked = table.T_checked
+                table_list_A.Items.Add(newitem)
             Next
         End If
     End Sub
@@ -596,13 +605,14 @@ Partial Public Class Frmデータ構造比較
             For i = 0 To m_indexlist_A.Count - 1
                 index = m_indexlist_A(i)
                 ' Five digits, e.g. 12 gives "00012".
-                index_list_A.Items.Add(index.I_NO.ToString("D5"))
-                index_list_A.Items(i).SubItems.Add(index.I_NON_UNIQUE.ToString())
-                index_list_A.Items(i).SubItems.Add(index.I_INDEX_NAME)
-                index_list_A.Items(i).SubItems.Add(index.I_TYPE.ToString())
-                index_list_A.Items(i).SubItems.Add(index.I_ORDINAL_POSITION.ToString())
-                index_list_A.Items(i).SubItems.Add(index.I_COLUMN_NAME)
-                index_list_A.Items(i).SubItems.Add(index.I_ASC_OR_DESC)
+                Dim newitem As New ListViewItem(index.I_NO.ToString("D5"))
+                newitem.SubItems.Add(index.I_NON_UNIQUE.ToString())
+                newitem.SubItems.Add(index.I_INDEX_NAME)
+                newitem.SubItems.Add(index.I_TYPE.ToString())
+                newitem.SubItems.Add(index.I_ORDINAL_POSITION.ToString())
+                newitem.SubItems.Add(index.I_COLUMN_NAME)
+                newitem.SubItems.Add(index.I_ASC_OR_DESC)
+                index_list_A.Items.Add(newitem)
             Next
         End If
     End Sub
@@ -615,24 +625,25 @@ Partial Public Class Frmデータ構造比較
         If (m_columnlist_A.Count > 0) Then
             For i = 0 To m_columnlist_A.Count - 1
                 column = m_columnlist_A(i)
-                column_list_A.Items.Add(column.C_NO.ToString("D5"))
-                column_list_A.Items(i).SubItems.Add(column.C_COLUMN_NAME)
-                column_list_A.Items(i).SubItems.Add(column.C_DATA_TYPE.ToString())
-                column_list_A.Items(i).SubItems.Add(column.C_TYPE_NAME)
-                column_list_A.Items(i).SubItems.Add(column.C_COLUMN_SIZE.ToString())
-                column_list_A.Items(i).SubItems.Add(column.C_BUFFER_LENGTH.ToString())
-                column_list_A.Items(i).SubItems.Add(column.C_DECIMAL_DIGITS.ToString())
-                column_list_A.Items(i).SubItems.Add(column.C_NUM_PREC_RADIX.ToString())
-                column_list_A.Items(i).SubItems.Add(column.C_FRAMEWORK_TYPE)
-                column_list_A.Items(i).SubItems.Add(column.C_NULLABLE.ToString())
-                column_list_A.Items(i).SubItems.Add(column.C_REMARKS)
-                column_list_A.Items(i).SubItems.Add(column.C_COLUMN_DEF)
-                column_list_A.Items(i).SubItems.Add(column.C_SQL_DATA_TYPE.ToString())
-                column_list_A.Items(i).SubItems.Add(column.C_ORDINAL_POSITION.ToString())
-                column_list_A.Items(i).SubItems.Add(column.C_IS_NULLABLE)
-                ' Checked is set last because checking an item runs column_list_A_ItemChecked,
-                ' which reads SubItems(1).
-                column_list_A.Items(i).Checked = column.C_checked
+                Dim newitem As New ListViewItem(column.C_NO.ToString("D5"))
+                newitem.SubItems.Add(column.C_COLUMN_NAME)
+                newitem.SubItems.Add(column.C_DATA_TYPE.ToString())
+                newitem.SubItems.Add(column.C_TYPE_NAME)
+                newitem.SubItems.Add(column.C_COLUMN_SIZE.ToString())
+                newitem.SubItems.Add(column.C_BUFFER_LENGTH.ToString())
+                newitem.SubItems.Add(column.C_DECIMAL_DIGITS.ToString())
+                newitem.SubItems.Add(column.C_NUM_PREC_RADIX.ToString())
+                newitem.SubItems.Add(column.C_FRAMEWORK_TYPE)
+                newitem.SubItems.Add(column.C_NULLABLE.ToString())
+                newitem.SubItems.Add(column.C_REMARKS)
+                newitem.SubItems.Add(column.C_COLUMN_DEF)
+                newitem.SubItems.Add(column.C_SQL_DATA_TYPE.ToString())
+                newitem.SubItems.Add(column.C_ORDINAL_POSITION.ToString())
+                newitem.SubItems.Add(column.C_IS_NULLABLE)
+                ' The item is added complete, with Checked set, because checking an item runs
+                ' column_list_A_ItemChecked, which reads SubItems(1).
+                newitem.Checked = column.C_checked
+                column_list_A.Items.Add(newitem)
             Next
         End If
     End Sub
@@ -687,7 +698,7 @@ Partial Public Class Frmデータ構造比較
         i = 0
         While myreader.Read()
             ' Row numbers start at 1 and use eight digits, e.g. the first row shows "00000001".
-            data_list_A.Items.Add((i + 1).ToString("D8"))
+            Dim newitem As New ListViewItem((i + 1).ToString("D8"))
             For j = 0 To myreader.FieldCount - 1
                 ' The type is looked up by column name in A's column list for the selected table.
                 mycolumn = get_column_A(myreader.GetName(j))
@@ -705,8 +716,9 @@ Partial Public Class Frmデータ構造比較
                             dt_str = myreader.GetValue(j).ToString
                     End Select
                 End If
-                data_list_A.Items(i).SubItems.Add(dt_str)
+                newitem.SubItems.Add(dt_str)
             Next
+            data_list_A.Items.Add(newitem)
             i += 1
         End While
         myreader.Close()
