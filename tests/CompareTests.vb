@@ -71,7 +71,7 @@ Public Class CompareTests
         Assert.StartsWith("sql = ""CREATE TABLE [cmp_only_a] (", f.SQLALTER_B.Text)
         ' The text of a table without a key or index creates it on the other side.
         exec(S2, vb_sql(f.SQLALTER_B.Text))
-        Assert.Equal("id int(11);name varchar(20);", query_text(S2, "SELECT CONCAT(COLUMN_NAME, ' ', COLUMN_TYPE), '' FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = 'cmp_only_a' ORDER BY COLUMN_NAME").Replace(",;", ";"))
+        Assert.Equal("id int(11);name varchar(20);", column_types(S2, "cmp_only_a"))
     End Sub
 
     <Fact>

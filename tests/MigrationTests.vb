@@ -162,12 +162,4 @@ Public Class MigrationTests
         set_table_def_B()
         Assert.Equal(" ORDER BY [id]", set_orderby_B("mig_diff"))
     End Sub
-
-    Private Function key_columns(ByVal connectstr As String, ByVal table As String) As String
-        Return query_text(connectstr, "SELECT COLUMN_NAME, INDEX_NAME FROM INFORMATION_SCHEMA.STATISTICS WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = '" & table & "' ORDER BY COLUMN_NAME")
-    End Function
-
-    Private Function column_types(ByVal connectstr As String, ByVal table As String) As String
-        Return query_text(connectstr, "SELECT CONCAT(COLUMN_NAME, ' ', COLUMN_TYPE), '' FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = '" & table & "' ORDER BY COLUMN_NAME").Replace(",;", ";")
-    End Function
 End Class

@@ -107,7 +107,7 @@ Public Class ReferenceTests
             exec(S1, "DROP TABLE [" & table & "]")
             exec(S1, vb_sql(f.SQLCREATE.Text))
         Next
-        Assert.Equal("note,IDX_note;", query_text(S1, "SELECT COLUMN_NAME, INDEX_NAME FROM INFORMATION_SCHEMA.STATISTICS WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = 'ref_note'"))
+        Assert.Equal("note,IDX_note;", key_columns(S1, "ref_note"))
     End Sub
 
     <Fact>

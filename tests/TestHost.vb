@@ -159,6 +159,17 @@ Public Module TestHost
     End Function
 
     ''' <summary>
+    ''' A table's index columns as "column,index;" and its columns as "name type;", in name order.
+    ''' </summary>
+    Public Function key_columns(ByVal connectstr As String, ByVal table As String) As String
+        Return query_text(connectstr, "SELECT COLUMN_NAME, INDEX_NAME FROM INFORMATION_SCHEMA.STATISTICS WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = '" & table & "' ORDER BY COLUMN_NAME")
+    End Function
+
+    Public Function column_types(ByVal connectstr As String, ByVal table As String) As String
+        Return query_text(connectstr, "SELECT CONCAT(COLUMN_NAME, ' ', COLUMN_TYPE), '' FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = '" & table & "' ORDER BY COLUMN_NAME").Replace(",;", ";")
+    End Function
+
+    ''' <summary>
     ''' Types one side's definition for the stand-in: server, database, login and password.
     ''' </summary>
     Public Sub define(ByVal server As TextBox, ByVal database As TextBox, ByVal user As TextBox, ByVal password As TextBox, ByVal name As String, ByVal login As String)
