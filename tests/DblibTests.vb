@@ -31,6 +31,7 @@ Public Class DblibTests
         Assert.Equal("LONGCHAR", get_DB_データ型("A", "ntext").型)
         Assert.Equal("NVARCHAR", get_DB_データ型("A", "char").型)
         Assert.Equal(4, get_DB_データ型("M", "date").type_class)
+        Assert.Equal("LONGBLOB", get_DB_データ型("M", "longblob").型)
         Assert.Equal("System.Decimal", get_DB_データ型("O", "number").Framework型)
         Assert.Equal(2, get_DB_データ型("P", "boolean").size_spec)
         ' A name with no entry gives an empty type of class 0.

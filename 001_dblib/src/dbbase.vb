@@ -647,16 +647,16 @@ Public Class dbbase
         mysql_d_type.Add(a)
 
         a.init()
-        a.型 = "BOLB" : a.Framework型 = "System.Byte[]" : a.type_class = 5 : a.size_spec = 0 : a.説明 = "MAX 65,535BYTE" : a.サイズ = "桁数指定なし" : a.範囲 = "" : a.初期値 = ""
+        a.型 = "BLOB" : a.Framework型 = "System.Byte[]" : a.type_class = 5 : a.size_spec = 0 : a.説明 = "MAX 65,535BYTE" : a.サイズ = "桁数指定なし" : a.範囲 = "" : a.初期値 = ""
         mysql_d_type.Add(a)
         a.init()
-        a.型 = "TINYBOLB" : a.Framework型 = "System.Byte[]" : a.type_class = 5 : a.size_spec = 0 : a.説明 = "MAX 255BYTE" : a.サイズ = "桁数指定なし" : a.範囲 = "" : a.初期値 = ""
+        a.型 = "TINYBLOB" : a.Framework型 = "System.Byte[]" : a.type_class = 5 : a.size_spec = 0 : a.説明 = "MAX 255BYTE" : a.サイズ = "桁数指定なし" : a.範囲 = "" : a.初期値 = ""
         mysql_d_type.Add(a)
         a.init()
-        a.型 = "MEDIUMBOLB" : a.Framework型 = "System.Byte[]" : a.type_class = 5 : a.size_spec = 0 : a.説明 = "MAX 16,777,215BYTE" : a.サイズ = "桁数指定なし" : a.範囲 = "" : a.初期値 = ""
+        a.型 = "MEDIUMBLOB" : a.Framework型 = "System.Byte[]" : a.type_class = 5 : a.size_spec = 0 : a.説明 = "MAX 16,777,215BYTE" : a.サイズ = "桁数指定なし" : a.範囲 = "" : a.初期値 = ""
         mysql_d_type.Add(a)
         a.init()
-        a.型 = "LONGBOLB" : a.Framework型 = "System.Byte[]" : a.type_class = 5 : a.size_spec = 0 : a.説明 = "MAX 4GBYTE" : a.サイズ = "桁数指定なし" : a.範囲 = "" : a.初期値 = ""
+        a.型 = "LONGBLOB" : a.Framework型 = "System.Byte[]" : a.type_class = 5 : a.size_spec = 0 : a.説明 = "MAX 4GBYTE" : a.サイズ = "桁数指定なし" : a.範囲 = "" : a.初期値 = ""
         mysql_d_type.Add(a)
     End Sub
     ''' <summary>
