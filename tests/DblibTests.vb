@@ -167,7 +167,8 @@ Public Class DblibTests
 
     <Fact>
     Public Sub SQL_CREATEの文()
-        Dim columns As New List(Of DB_column) From {col("id", "int"), col("name", "nvarchar", 50), col("price", "decimal", 10, 2), col("shape", "no_such_type")}
+        ' A column of no type is left out; the comma stands before every written column but the first.
+        Dim columns As New List(Of DB_column) From {col("shape", "no_such_type"), col("id", "int"), col("name", "nvarchar", 50), col("price", "decimal", 10, 2)}
         Dim indexes As New List(Of DB_index) From {idx("PK", "id", 0), idx("IDX", "name", 1)}
         Dim q As String = Chr(34)
         Assert.Equal("sql = " & q & "CREATE TABLE [t] (" & q & vbCrLf &
@@ -178,7 +179,7 @@ Public Class DblibTests
                      "sql = " & q & "CREATE INDEX [IDX_name] On t ([name])" & q & vbCrLf & vbCrLf,
                      get_SQLCREATE("S", "t", columns, indexes))
         ' Without a key the column list is closed by a line of its own, before any CREATE INDEX.
-        Dim one As List(Of DB_column) = columns.Take(1).ToList()
+        Dim one As List(Of DB_column) = columns.Take(2).ToList()
         Dim table As String = "sql = " & q & "CREATE TABLE [t] (" & q & vbCrLf & "sql = sql & " & q & "[id] int" & q & vbCrLf & "sql = sql & " & q & ")" & q & vbCrLf
         Assert.Equal(table, get_SQLCREATE("S", "t", one, New List(Of DB_index)))
         Assert.Equal(table & vbCrLf & "sql = " & q & "CREATE INDEX [IDX_id] On t ([id])" & q & vbCrLf & vbCrLf,

@@ -75,12 +75,17 @@ Public Class MigrationTests
     <Fact>
     Public Sub M4_他の種類の移行先には_その種類の型で作る()
         Dim f As データ構造移行.frmデータ構造移行 = form_on_testdbs()
+        exec(S1, "CREATE TABLE [mig_logs] ([ts] DATETIME, [level] VARCHAR(10))", "CREATE INDEX [ix_mig_level] ON [mig_logs] ([level])")
+        click(f.btn_connect_A)
         f.DBbox_B.SelectedIndex = 4
         f.chb_edit_B.Checked = True
         enter_text(f.connectstr_B, S2)
         click(f.btn_connect_B)
         answer_dialogs(Sub() click(f.btn_実行))
         Assert.Equal("line_no int(11);order_no int(11);qty double;", column_types(S2, "mig_line"))
+        ' Kind P has no date type: the first column is left out, and the table is still created.
+        Assert.Equal("level varchar(10);", column_types(S2, "mig_logs"))
+        Assert.Equal("level,ix_mig_level;", key_columns(S2, "mig_logs"))
         f.chb_edit_B.Checked = False
     End Sub
 

@@ -99,8 +99,8 @@ Public Class ReferenceTests
                                  "sql = sql & "" FROM [ref_line]""", "sql = sql & "" WHERE [ref_line].[order_no] = "" & oneline.order_no.ToString",
                                  "sql = sql & "" AND [ref_line].[line_no] = "" & oneline.line_no.ToString", ""), f.SQLSELECT.Text)
         ' The CREATE text of a table without an index and of one with only a non-unique index
-        ' recreates the table.
-        exec(S1, "CREATE TABLE [ref_memo] ([id] INT, [memo] TEXT)", "CREATE TABLE [ref_note] ([id] INT, [note] VARCHAR(10))", "CREATE INDEX [IDX_n] ON [ref_note] ([note])")
+        ' recreates the table, without a first column of a type that kind S lacks.
+        exec(S1, "CREATE TABLE [ref_memo] ([y] YEAR, [id] INT, [memo] TEXT)", "CREATE TABLE [ref_note] ([id] INT, [note] VARCHAR(10))", "CREATE INDEX [IDX_n] ON [ref_note] ([note])")
         click(f.btn_connect)
         For Each table As String In {"ref_memo", "ref_note"}
             select_table(f.table_list, table)
@@ -108,6 +108,7 @@ Public Class ReferenceTests
             exec(S1, vb_sql(f.SQLCREATE.Text))
         Next
         Assert.Equal("note,IDX_note;", key_columns(S1, "ref_note"))
+        Assert.Equal("id int(11);memo text;", column_types(S1, "ref_memo"))
     End Sub
 
     <Fact>

@@ -1866,6 +1866,7 @@ Public Class dbbase
         Dim ret_text As String = ""
         Dim i As Integer
         Dim ix As Integer
+        Dim written_cnt As Integer = 0
         Dim prim_key_sw As Boolean = False
         Dim index_sw As Boolean = False
         '-------------------------------
@@ -1880,9 +1881,10 @@ Public Class dbbase
                 If DBd_type.type_class <> 0 Then
                     ret_text &= vbCrLf
                     ret_text &= "sql = sql & " & Chr(34)
-                    If i <> 0 Then
+                    If written_cnt <> 0 Then
                         ret_text &= ","
                     End If
+                    written_cnt += 1
                     ret_text &= "[" & wk_column.C_COLUMN_NAME & "]"
                     ret_text &= Space(1)
                     ' The type written is C_TYPE_NAME exactly as read from the schema, not a

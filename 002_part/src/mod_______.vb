@@ -509,6 +509,7 @@ Module modデータ構造移行
     Private Sub create_table_A2B()
 
         Dim column_cnt As Int32
+        Dim written_cnt As Int32 = 0
         Dim DB_column0 As DB_column
         Dim sql As String
         Dim d_type_A As DBd_type
@@ -531,9 +532,10 @@ Module modデータ構造移行
             ' A column whose type cannot be resolved on both sides is left out of the CREATE
             ' TABLE.
             If d_type_A.型 <> "" And d_type_B.型 <> "" Then
-                If column_cnt <> 0 Then
+                If written_cnt <> 0 Then
                     sql = sql + ","
                 End If
+                written_cnt += 1
                 sql = sql + "[" + DB_column0.C_COLUMN_NAME + "]"
                 sql = sql + Space(1)
                 sql = sql + d_type_B.型

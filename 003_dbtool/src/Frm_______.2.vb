@@ -1052,6 +1052,7 @@ Module Modデータ構造参照
         Dim column As dblib.dbbase.DB_column
         Dim DBd_type As dblib.dbbase.DBd_type
         Dim i1 As Integer
+        Dim written_cnt As Integer = 0
 
         updstr = "sql = " + ControlChars.Quote
         If m_columnlist.Count > 0 Then
@@ -1064,9 +1065,10 @@ Module Modデータ構造参照
                 If DBd_type.type_class <> 0 Then
                     updstr = updstr + vbCrLf
                     updstr = updstr + "sql = sql & " + ControlChars.Quote
-                    If i1 <> 0 Then
+                    If written_cnt <> 0 Then
                         updstr = updstr + ","
                     End If
+                    written_cnt += 1
                     updstr = updstr + "[" + column.C_COLUMN_NAME + "]"
                     updstr = updstr + Space(1)
                     updstr = updstr + (column.C_TYPE_NAME)
