@@ -156,9 +156,11 @@ Public Class DblibTests
     <Fact>
     Public Sub SQL_ALTERの文()
         Dim r As New List(Of DB_column) From {col("id", "int"), col("name", "nvarchar", 50), col("price", "decimal", 10, 2), col("note", "nvarchar", 100)}
-        Dim l As New List(Of DB_column) From {col("id", "int"), col("name", "nvarchar", 20), col("price", "decimal", 10, 2)}
+        Dim l As New List(Of DB_column) From {col("id", "int"), col("name", "nvarchar", 20), col("price", "decimal", 12, 2)}
+        ' Each altered column has a statement of its own.
         Assert.Equal("ALTER TABLE [t] ADD" & vbCrLf & " [note] nvarchar(100)" & vbCrLf & vbCrLf & vbCrLf &
-                     "ALTER TABLE [t] ALTER COLUMN" & vbCrLf & " [name] nvarchar(50)" & vbCrLf,
+                     "ALTER TABLE [t] ALTER COLUMN" & vbCrLf & " [name] nvarchar(50)" & vbCrLf &
+                     "ALTER TABLE [t] ALTER COLUMN" & vbCrLf & " [price] decimal(10,2)" & vbCrLf,
                      get_SQLALter("S", "t", r, "S", "t", l))
         Dim m As New List(Of DB_column) From {col("id", "INT"), col("name", "VARCHAR", 50), col("price", "DECIMAL", 10, 2)}
         Assert.Equal("ALTER TABLE [t] ADD" & vbCrLf & " [note] VARCHAR(100)" & vbCrLf, get_SQLALter("S", "t", r, "M", "t", m))
@@ -189,14 +191,15 @@ Public Class DblibTests
     <Fact>
     Public Sub 問い合わせの行をCSVに出力()
         use_folder("dblib")
-        exec(S1, "DROP TABLE IF EXISTS [lib_csv]", "CREATE TABLE [lib_csv] ([id] INT PRIMARY KEY, [name] VARCHAR(10))", "INSERT INTO [lib_csv] VALUES (1, 'a'), (2, NULL)")
+        exec(S1, "DROP TABLE IF EXISTS [lib_csv]", "CREATE TABLE [lib_csv] ([id] INT PRIMARY KEY, [name] VARCHAR(10))", "INSERT INTO [lib_csv] VALUES (1, 'a'), (2, NULL), (3, 'b,""c""\nd')")
         Dim path As String = IO.Path.Combine(gplib.gpbase.cur_path, "lib_csv.csv")
         Dim cn As New OdbcConnection
         DBopen(cn, S1)
         Assert.True(db_outtext(cn, "SELECT [id], [name] FROM [lib_csv] ORDER BY [id]", path))
         Assert.False(db_outtext(cn, "SELECT * FROM [no_such_table]", path & "2"))
         cn.Close()
-        Assert.Equal({"id,name", "1,a", "2,"}, IO.File.ReadAllLines(path))
+        ' Text is quoted, so a comma, a quote or a line break stays in its field.
+        Assert.Equal({"id,name", "1,""a""", "2,", "3,""b,""""c""""", "d"""}, IO.File.ReadAllLines(path))
         Assert.False(IO.File.Exists(path & "2"))
     End Sub
 End Class

@@ -1399,8 +1399,8 @@ Public Class dbbase
     ''' Builds the statements that bring the L table in line with the R column list. Each R column
     ''' with no same-named L column is added, and each same-named column of the same class but
     ''' different size is altered. L columns missing from R are never touched. The result is the ADD
-    ''' statement, a blank line, then the ALTER statement, or an empty string when there is nothing
-    ''' to change.
+    ''' statement, a blank line, then one ALTER statement per altered column, or an empty string
+    ''' when there is nothing to change.
     ''' </summary>
     Public Shared Function get_SQLALter(ByVal R_database As String, ByVal R_tablename As String, ByVal R_columnlist As List(Of DB_column), ByVal L_database As String, ByVal L_tablename As String, ByVal L_columnlist As List(Of DB_column)) As String
         Dim ret_str As String = ""
@@ -1408,7 +1408,6 @@ Public Class dbbase
         Dim sql_alter As String = ""
 
         Dim add_index As Integer = -1
-        Dim alter_index As Integer = -1
         Dim i, j As Integer
         Dim column_add_sw As Boolean
         Dim column_alter_sw As Boolean
@@ -1467,18 +1466,10 @@ Public Class dbbase
                             Exit For
                         End If
                         If column_alter_sw = False Then
-                            alter_index += 1
-                            ' The statement header is written once, at the first changed column.
-                            ' Later columns are joined with a leading comma and the first with a
-                            ' space, so all changes share one ALTER TABLE.
-                            If alter_index = 0 Then
-                                sql_alter = "ALTER TABLE [" & L_tablename & "] ALTER COLUMN" & vbCrLf
-                            End If
-                            If alter_index > 0 Then
-                                sql_alter &= ","
-                            Else
-                                sql_alter &= " "
-                            End If
+                            ' Each changed column gets a statement of its own, as ALTER COLUMN
+                            ' takes one column.
+                            sql_alter &= "ALTER TABLE [" & L_tablename & "] ALTER COLUMN" & vbCrLf
+                            sql_alter &= " "
                             ' The column keeps L's type name but takes R's size and scale. For
                             ' example, R nvarchar(100) against L nvarchar(50) gives "[col]
                             ' nvarchar(100)".
@@ -1925,7 +1916,7 @@ Public Class dbbase
                         ret_text &= ","
                         ret_text &= "CONSTRAINT [" & tablename & "_PK] PRIMARY KEY ("
                     End If
-                    If i > 0 Then
+                    If ix > 0 Then
                         ret_text &= ","
                     End If
                     ret_text &= "[" & wk_index.I_COLUMN_NAME & "]"
@@ -2015,14 +2006,19 @@ Public Class dbbase
                 'データを読み込みテキストファイルに書き込む
                 Do While rst.Read
                     lines = ""
-                    ' Values are written as ToString gives them, with no quoting. DBNull becomes
-                    ' an empty field, and dates and numbers follow the current culture's format.
+                    ' Values are written as ToString gives them. Text is quoted, with its quotes
+                    ' doubled, so that a comma or line break stays inside its field. DBNull
+                    ' becomes an empty field, and dates and numbers follow the current culture's
+                    ' format.
                     For i = 0 To rst.FieldCount - 1
                         If i <> 0 Then lines &= ","
                         ' カラムタイプ取得
                         columntype = rst.GetFieldType(i).ToString
                         '文字列値取得
                         values = rst.GetValue(i).ToString
+                        If columntype = "System.String" And Not rst.IsDBNull(i) Then
+                            values = Chr(34) & values.Replace(Chr(34), Chr(34) & Chr(34)) & Chr(34)
+                        End If
                         'カンマ区切りへ追加
                         lines &= values
                     Next
