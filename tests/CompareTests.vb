@@ -33,6 +33,9 @@ Public Class CompareTests
         Assert.Equal({"cmp_changed", "cmp_only_b"}, checked_names(f.table_list_B))
         f.table_list_A.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(3).Text = "cmp_same").Checked = True
         Assert.Equal({"cmp_changed", "cmp_only_a"}, checked_names(f.table_list_A))
+        ' The logins, passwords and connection strings are not saved as plain text.
+        Assert.DoesNotContain("test1", saved_settings())
+        Assert.DoesNotContain("test2", saved_settings())
         Init_data()
         Assert.Equal(S1, m_DB_A.connectstr)
         Assert.Equal(S2, m_DB_B.connectstr)

@@ -40,6 +40,9 @@ Public Class MigrationTests
         Assert.True(f.btn_実行.Enabled)
         click(f.rbtn_データ)
         Assert.Equal({"mig_same"}, checked_names(f.table_list_A))
+        ' The logins, passwords and connection strings are not saved as plain text.
+        Assert.DoesNotContain("test1", saved_settings())
+        Assert.DoesNotContain("test2", saved_settings())
         Init_data()
         Assert.Equal(S1, m_DB_A.connectstr)
         Assert.Equal(S2, m_DB_B.connectstr)

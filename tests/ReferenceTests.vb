@@ -49,6 +49,8 @@ Public Class ReferenceTests
         Dim f As dbtool.Frmデータ構造参照 = form_on_testdb()
         Assert.Equal({"ref_item", "ref_line"}, column_texts(f.table_list, 3))
         Assert.Equal({"0000000003", "0000000003"}, column_texts(f.table_list, 6))
+        ' The login, password and connection string are not saved as plain text.
+        Assert.DoesNotContain("test1", saved_settings())
         Init_data()
         Assert.Equal(S1, m_DB.connectstr)
         Assert.Equal("testdb1", m_DB.database_name)

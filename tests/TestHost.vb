@@ -193,6 +193,13 @@ Public Module TestHost
     End Function
 
     ''' <summary>
+    ''' The text of the program's settings file (<prog_name>.cnfg).
+    ''' </summary>
+    Public Function saved_settings() As String
+        Return IO.File.ReadAllText(IO.Path.Combine(gplib.gpbase.cur_path, gplib.gpbase.prog_name & ".cnfg"))
+    End Function
+
+    ''' <summary>
     ''' The TABLE_NAME of the checked rows of a table list, in name order.
     ''' </summary>
     Public Function checked_names(ByVal list As ListView) As String()

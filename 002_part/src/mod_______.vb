@@ -84,29 +84,29 @@ Module modデータ構造移行
                     m_DB_A.DBsource = fields(2)
                     m_DB_A.server_name = fields(3)
                     m_DB_A.database_name = fields(4)
-                    m_DB_A.userID = fields(5)
-                    m_DB_A.password = fields(6)
+                    m_DB_A.userID = unprotect_text(fields(5))
+                    m_DB_A.password = unprotect_text(fields(6))
                     ' A value other than "True" or "False" leaves chb_edit as it was.
                     If fields(7) = "False" Then
                         m_DB_A.chb_edit = False
                     ElseIf fields(7) = "True" Then
                         m_DB_A.chb_edit = True
                     End If
-                    m_DB_A.connectstr = fields(8)
+                    m_DB_A.connectstr = unprotect_text(fields(8))
                 ElseIf counter = 2 Then
                     m_DB_B.database = fields(0)
                     m_DB_B.odbc_driver = fields(1)
                     m_DB_B.DBsource = fields(2)
                     m_DB_B.server_name = fields(3)
                     m_DB_B.database_name = fields(4)
-                    m_DB_B.userID = fields(5)
-                    m_DB_B.password = fields(6)
+                    m_DB_B.userID = unprotect_text(fields(5))
+                    m_DB_B.password = unprotect_text(fields(6))
                     If fields(7) = "False" Then
                         m_DB_B.chb_edit = False
                     ElseIf fields(7) = "True" Then
                         m_DB_B.chb_edit = True
                     End If
-                    m_DB_B.connectstr = fields(8)
+                    m_DB_B.connectstr = unprotect_text(fields(8))
                 End If
             End While
 
@@ -136,22 +136,23 @@ Module modデータ構造移行
 
         line = ""
         ' The driver, source and connection string are quoted because driver names such as
-        ' "(*.mdb, *.accdb)" contain commas. The other fields are not quoted, so a comma in them
+        ' "(*.mdb, *.accdb)" contain commas. The login, the password and the connection string
+        ' are written by protect_text, whose text holds no comma; a comma in the other fields
         ' would shift the fields when read back.
         line += m_DB_A.database + "," + """" + m_DB_A.odbc_driver + """" + "," _
             + """" + m_DB_A.DBsource + """" + "," + m_DB_A.server_name + "," _
-            + m_DB_A.database_name + "," + m_DB_A.userID + "," _
-            + m_DB_A.password + "," + m_DB_A.chb_edit.ToString() + "," _
-            + """" + m_DB_A.connectstr + """"
+            + m_DB_A.database_name + "," + protect_text(m_DB_A.userID) + "," _
+            + protect_text(m_DB_A.password) + "," + m_DB_A.chb_edit.ToString() + "," _
+            + """" + protect_text(m_DB_A.connectstr) + """"
         stream.WriteLine(line)
 
 
         line = ""
         line += m_DB_B.database + "," + """" + m_DB_B.odbc_driver + """" + "," _
             + """" + m_DB_B.DBsource + """" + "," + m_DB_B.server_name + "," _
-            + m_DB_B.database_name + "," + m_DB_B.userID + "," _
-            + m_DB_B.password + "," + m_DB_B.chb_edit.ToString() + "," _
-            + """" + m_DB_B.connectstr + """"
+            + m_DB_B.database_name + "," + protect_text(m_DB_B.userID) + "," _
+            + protect_text(m_DB_B.password) + "," + m_DB_B.chb_edit.ToString() + "," _
+            + """" + protect_text(m_DB_B.connectstr) + """"
         stream.WriteLine(line)
 
         stream.Close()

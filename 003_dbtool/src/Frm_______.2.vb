@@ -114,14 +114,14 @@ Module Modデータ構造参照
                     m_DB.DBsource = Line(2)
                     m_DB.server_name = Line(3)
                     m_DB.database_name = Line(4)
-                    m_DB.userID = Line(5)
-                    m_DB.password = Line(6)
+                    m_DB.userID = unprotect_text(Line(5))
+                    m_DB.password = unprotect_text(Line(6))
                     If Line(7) = "False" Then
                         m_DB.chb_edit = False
                     ElseIf Line(7) = "True" Then
                         m_DB.chb_edit = True
                     End If
-                    m_DB.connectstr = Line(8)
+                    m_DB.connectstr = unprotect_text(Line(8))
                 End If
             End While
             parser.Close()
@@ -151,13 +151,13 @@ Module Modデータ構造参照
         strmsg = strmsg + ","
         strmsg = strmsg + m_DB.database_name
         strmsg = strmsg + ","
-        strmsg = strmsg + m_DB.userID
+        strmsg = strmsg + protect_text(m_DB.userID)
         strmsg = strmsg + ","
-        strmsg = strmsg + m_DB.password
+        strmsg = strmsg + protect_text(m_DB.password)
         strmsg = strmsg + ","
         strmsg = strmsg + m_DB.chb_edit.ToString
         strmsg = strmsg + ","
-        strmsg = strmsg + ControlChars.Quote + m_DB.connectstr + ControlChars.Quote
+        strmsg = strmsg + ControlChars.Quote + protect_text(m_DB.connectstr) + ControlChars.Quote
         s_writer.WriteLine(strmsg)
         s_writer.Close()
 

@@ -55,8 +55,8 @@ Module Modデータ構造比較
                     m_DB_A.DBsource = line(2)
                     m_DB_A.server_name = line(3)
                     m_DB_A.database_name = line(4)
-                    m_DB_A.userID = line(5)
-                    m_DB_A.password = line(6)
+                    m_DB_A.userID = unprotect_text(line(5))
+                    m_DB_A.password = unprotect_text(line(6))
                     ' Any value other than exactly "True" or "False" leaves chb_edit as it was
                     ' before the file was read.
                     If line(7) = "False" Then
@@ -64,21 +64,21 @@ Module Modデータ構造比較
                     ElseIf line(7) = "True" Then
                         m_DB_A.chb_edit = True
                     End If
-                    m_DB_A.connectstr = line(8)
+                    m_DB_A.connectstr = unprotect_text(line(8))
                 ElseIf no = 2 Then
                     m_DB_B.database = line(0)
                     m_DB_B.odbc_driver = line(1)
                     m_DB_B.DBsource = line(2)
                     m_DB_B.server_name = line(3)
                     m_DB_B.database_name = line(4)
-                    m_DB_B.userID = line(5)
-                    m_DB_B.password = line(6)
+                    m_DB_B.userID = unprotect_text(line(5))
+                    m_DB_B.password = unprotect_text(line(6))
                     If line(7) = "False" Then
                         m_DB_B.chb_edit = False
                     ElseIf line(7) = "True" Then
                         m_DB_B.chb_edit = True
                     End If
-                    m_DB_B.connectstr = line(8)
+                    m_DB_B.connectstr = unprotect_text(line(8))
                 End If
             End While
             parser.Close()
@@ -131,13 +131,13 @@ Module Modデータ構造比較
         write_record = write_record & ","
         write_record = write_record & m_DB_A.database_name
         write_record = write_record & ","
-        write_record = write_record & m_DB_A.userID
+        write_record = write_record & protect_text(m_DB_A.userID)
         write_record = write_record & ","
-        write_record = write_record & m_DB_A.password
+        write_record = write_record & protect_text(m_DB_A.password)
         write_record = write_record & ","
         write_record = write_record & m_DB_A.chb_edit.ToString
         write_record = write_record & ","
-        write_record = write_record & """" & m_DB_A.connectstr & """"
+        write_record = write_record & """" & protect_text(m_DB_A.connectstr) & """"
         sw.WriteLine(write_record)
         write_record = ""
         write_record = write_record & m_DB_B.database
@@ -150,13 +150,13 @@ Module Modデータ構造比較
         write_record = write_record & ","
         write_record = write_record & m_DB_B.database_name
         write_record = write_record & ","
-        write_record = write_record & m_DB_B.userID
+        write_record = write_record & protect_text(m_DB_B.userID)
         write_record = write_record & ","
-        write_record = write_record & m_DB_B.password
+        write_record = write_record & protect_text(m_DB_B.password)
         write_record = write_record & ","
         write_record = write_record & m_DB_B.chb_edit.ToString
         write_record = write_record & ","
-        write_record = write_record & """" & m_DB_B.connectstr & """"
+        write_record = write_record & """" & protect_text(m_DB_B.connectstr) & """"
         sw.WriteLine(write_record)
 
         sw.Close()

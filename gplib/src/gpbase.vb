@@ -42,6 +42,22 @@ Public Class gpbase
         End Try
     End Function
 
+    '設定ファイルに書くログインと接続文字列を、このユーザーだけが戻せる形（DPAPI、Base64）にする
+    Public Shared Function protect_text(ByVal text As String) As String
+        Dim bs As Byte() = System.Text.Encoding.UTF8.GetBytes(text)
+        Return Convert.ToBase64String(System.Security.Cryptography.ProtectedData.Protect(bs, Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+    End Function
+
+    'protect_text で書いた項目を戻す。戻せない項目（平文で書かれた以前の設定ファイル）はそのまま返す
+    Public Shared Function unprotect_text(ByVal text As String) As String
+        Try
+            Dim bs As Byte() = Convert.FromBase64String(text)
+            Return System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(bs, Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+            Return text
+        End Try
+    End Function
+
     'CSVの""で囲む項目用に " を "" へ変換
     Public Shared Function cnvcsvtext(ByVal text As String) As String
         Return text.Replace("""", """""")
