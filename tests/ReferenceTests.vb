@@ -77,6 +77,9 @@ Public Class ReferenceTests
                                     "sql &= "") VALUES """, "sql &= "")""" & vbCrLf}
             Assert.Contains(line, f.structure_str.Text)
         Next
+        ' The generated class names no password.
+        Assert.Contains("UID=test1;PWD=;", f.structure_str.Text)
+        Assert.DoesNotContain("PWD=test1", f.structure_str.Text)
         Assert.Equal("ref_item", f.main_tab.TabPages(9).Text)
         Assert.Equal({"1", "2", "3"}, column_texts(f.data_list, 1))
         Assert.Equal({"apple", "Null", "cherry's"}, column_texts(f.data_list, 2))
@@ -158,6 +161,11 @@ Public Class ReferenceTests
         IO.File.WriteAllLines(m_data.Filepath, {"name,price", """x"",1"})
         Assert.Equal(2, answer_dialogs(Sub() click(f.btn_CSV入力)))
         Assert.Equal(4L, scalar(S1, "SELECT COUNT(*) FROM [ref_item]"))
+        ' A first column that the table lacks is passed over.
+        IO.File.WriteAllLines(m_data.Filepath, {"memo,id,name", "x,1,""pear""", "x,5,""fig"""})
+        answer_dialogs(Sub() click(f.btn_CSV入力))
+        Assert.Equal("pear", scalar(S1, "SELECT [name] FROM [ref_item] WHERE [id] = 1"))
+        Assert.Equal("fig", scalar(S1, "SELECT [name] FROM [ref_item] WHERE [id] = 5"))
     End Sub
 
     <Fact>

@@ -402,6 +402,13 @@ Module Modデータ構造参照
         m_structurestr = updstr
 
     End Sub
+    ''' <summary>
+    ''' The connection string that the generated class opens, with the password left out (PWD=), so
+    ''' that no password is written into the generated source.
+    ''' </summary>
+    Private Function source_connectstr() As String
+        Return System.Text.RegularExpressions.Regex.Replace(m_DB.connectstr, "PWD=[^;]*", "PWD=", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+    End Function
     Private Function set_VB_read_oneline() As String
         Dim updstr As String
 
@@ -430,7 +437,7 @@ Module Modデータ構造参照
         updstr = updstr + "ret = False"
         updstr = updstr + vbCrLf
         updstr = updstr + Space(8)
-        updstr = updstr + "connectstring = " + ControlChars.Quote + m_DB.connectstr + ControlChars.Quote
+        updstr = updstr + "connectstring = " + ControlChars.Quote + source_connectstr() + ControlChars.Quote
         updstr = updstr + vbCrLf
         updstr = updstr + Space(8)
         updstr = updstr + "If DBbase.DBopen(dbcn, connectstring) = true Then"
@@ -506,7 +513,7 @@ Module Modデータ構造参照
         updstr = updstr + "ret = False"
         updstr = updstr + vbCrLf
         updstr = updstr + Space(8)
-        updstr = updstr + "connectstring = " + ControlChars.Quote + m_DB.connectstr + ControlChars.Quote
+        updstr = updstr + "connectstring = " + ControlChars.Quote + source_connectstr() + ControlChars.Quote
         updstr = updstr + vbCrLf
         updstr = updstr + Space(8)
         updstr = updstr + "If DBbase.DBopen(dbcn, connectstring) = true Then"
@@ -698,7 +705,7 @@ Module Modデータ構造参照
         updstr = updstr + "ret = False"
         updstr = updstr + vbCrLf
         updstr = updstr + Space(8)
-        updstr = updstr + "connectstring = " + ControlChars.Quote + m_DB.connectstr + ControlChars.Quote
+        updstr = updstr + "connectstring = " + ControlChars.Quote + source_connectstr() + ControlChars.Quote
         updstr = updstr + vbCrLf
         updstr = updstr + Space(8)
         updstr = updstr + "If DBbase.DBopen(dbcn, connectstring) = true Then"
@@ -813,7 +820,7 @@ Module Modデータ構造参照
         updstr = updstr + "ret = False"
         updstr = updstr + vbCrLf
         updstr = updstr + Space(8)
-        updstr = updstr + "connectstring = " + ControlChars.Quote + m_DB.connectstr + ControlChars.Quote
+        updstr = updstr + "connectstring = " + ControlChars.Quote + source_connectstr() + ControlChars.Quote
         updstr = updstr + vbCrLf
         updstr = updstr + Space(8)
         updstr = updstr + "If DBbase.DBopen(dbcn, connectstring) = true Then"
@@ -959,7 +966,7 @@ Module Modデータ構造参照
         updstr = updstr + "ret = False"
         updstr = updstr + vbCrLf
         updstr = updstr + Space(8)
-        updstr = updstr + "connectstring = " + ControlChars.Quote + m_DB.connectstr + ControlChars.Quote
+        updstr = updstr + "connectstring = " + ControlChars.Quote + source_connectstr() + ControlChars.Quote
         updstr = updstr + vbCrLf
         updstr = updstr + Space(8)
         updstr = updstr + "If DBbase.DBopen(dbcn, connectstring) = true Then"
@@ -1102,7 +1109,7 @@ Module Modデータ構造参照
                         updstr = updstr + ","
                         updstr = updstr + "CONSTRAINT [" + m_tablename + "_PK] PRIMARY KEY ("
                     End If
-                    If i1 > 0 Then
+                    If pk_columncnt > 0 Then
                         updstr = updstr + ","
                     End If
                     updstr = updstr + "[" + index.I_COLUMN_NAME + "]"
@@ -1544,6 +1551,7 @@ Module Modデータ構造参照
         Dim itemvalue(m_columnlist.Count + 1000) As String
         Dim updatetarget(m_columnlist.Count + 1000) As Integer
         Dim oneline_counter As Integer
+        Dim written_cnt As Integer
 
         Dim s_enc As System.Text.Encoding
         Dim ftp As Microsoft.VisualBasic.FileIO.TextFieldParser
@@ -1564,6 +1572,7 @@ Module Modデータ構造参照
 
         If cnt = 0 Then
             MsgBox("テーブルのプライマリキーが未定義のため処理できません")
+            ftp.Close()
             Exit Sub
         End If
 
@@ -1601,6 +1610,7 @@ Module Modデータ構造参照
                 Next
                 If pkcounter = False Then
                     MsgBox("テキストデータにプライマリキーが無いため処理できません")
+                    ftp.Close()
                     Exit Sub
                 End If
             End If
@@ -1644,6 +1654,7 @@ Module Modデータ構造参照
                 Next
                 If dblib.dbbase.DBopen(m_dbcn, m_DB.connectstr, False, "") = False Then
                     MsgBox("データベースに接続出来ないため処理できません")
+                    ftp.Close()
                     Exit Sub
                 End If
                 dbreader = dblib.dbbase.DBoneread(m_dbcn, SQL_where, False)
@@ -1651,13 +1662,15 @@ Module Modデータ構造参照
                     Dim updateflg As Boolean
                     If dbreader.Read = True Then
                         SQL_where = "UPDATE [" + m_tablename + "] SET"
+                        written_cnt = 0
                         For i4 = 0 To currentRow.Length - 1
                             If updatetarget(i4) = 1 Then
-                                If i4 = 0 Then
+                                If written_cnt = 0 Then
                                     SQL_where = SQL_where + " "
                                 Else
                                     SQL_where = SQL_where + ","
                                 End If
+                                written_cnt += 1
                                 SQL_where = SQL_where + "[" + itemname(i4) + "] = "
                                 dbcolumn = get_column(itemname(i4))
                                 DB_type = dblib.dbbase.get_DB_データ型(m_DB.database, dbcolumn.C_TYPE_NAME)
@@ -1696,17 +1709,19 @@ Module Modデータ構造参照
                     Else
                         SQL_where = "INSERT INTO [" + m_tablename + "] ("
                         updsql = ") VALUES ("
+                        written_cnt = 0
                         For i4 = 0 To currentRow.Length - 1
                             If updatetarget(i4) = 1 Then
-                                If i4 = 0 Then
+                                If written_cnt = 0 Then
                                     SQL_where = SQL_where + "["
                                 Else
                                     SQL_where = SQL_where + ",["
                                 End If
                                 SQL_where = SQL_where + itemname(i4) + "]"
-                                If i4 > 0 Then
+                                If written_cnt > 0 Then
                                     updsql = updsql + ","
                                 End If
+                                written_cnt += 1
                                 dbcolumn = get_column(itemname(i4))
                                 DB_type = dblib.dbbase.get_DB_データ型(m_DB.database, dbcolumn.C_TYPE_NAME)
                                 framework_type = dblib.dbbase.get_data_type(DB_type.Framework型)
@@ -1732,6 +1747,7 @@ Module Modデータ構造参照
                 m_dbcn.Close()
             End If
         Loop
+        ftp.Close()
 
     End Sub
 

@@ -935,6 +935,7 @@ Partial Class Frmデータ構造参照
         '
         Me.FilePath.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.FilePath.AllowDrop = True
         Me.FilePath.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.FilePath.Font = New System.Drawing.Font("MS UI Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.FilePath.Location = New System.Drawing.Point(238, 498)

@@ -890,13 +890,11 @@ Public Class Frmデータ構造参照
     End Sub
 
     Private Sub FilePath_DragEnter(sender As Object, e As DragEventArgs) Handles FilePath.DragEnter
-        '
-        If database.Text = "A" Then
-            If e.Data.GetDataPresent(DataFormats.FileDrop) Then
-                e.Effect = DragDropEffects.Copy
-            Else
-                e.Effect = DragDropEffects.None
-            End If
+        ' A CSV file can be dropped whatever the kind of database.
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then
+            e.Effect = DragDropEffects.Copy
+        Else
+            e.Effect = DragDropEffects.None
         End If
         '
     End Sub
