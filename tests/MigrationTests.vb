@@ -65,12 +65,14 @@ Public Class MigrationTests
     <Fact>
     Public Sub M4_構造の実行で表を作る()
         Dim f As データ構造移行.frmデータ構造移行 = form_on_testdbs()
+        exec(S1, "CREATE UNIQUE INDEX [UQ_mig_qty] ON [mig_line] ([qty])")
         answer_dialogs(Sub() click(f.btn_実行))
         Assert.Equal({"mig_diff", "mig_item", "mig_line", "mig_memo", "mig_same"}, column_texts(f.table_list_B, 3).OrderBy(Function(n) n).ToArray())
         Assert.Equal("id,PRIMARY;name,IDX_mig_name;", key_columns(S2, "mig_item"))
         Assert.Equal("memo,IDX_mig_memo;", key_columns(S2, "mig_memo"))
         Assert.Equal("id int(11);memo varchar(30);", column_types(S2, "mig_memo"))
-        Assert.Equal("line_no,PRIMARY;order_no,PRIMARY;", key_columns(S2, "mig_line"))
+        ' A unique index beside the key becomes a unique index of its own.
+        Assert.Equal("line_no,PRIMARY;order_no,PRIMARY;qty,UQ_mig_qty;", key_columns(S2, "mig_line"))
         Assert.Equal("active bit(1);created datetime;id int(11);name varchar(50);price decimal(10,2);", column_types(S2, "mig_item"))
         Assert.Equal(0L, scalar(S2, "SELECT COUNT(*) FROM [mig_item]"))
     End Sub
@@ -95,7 +97,11 @@ Public Class MigrationTests
     <Fact>
     Public Sub M5_データの実行で移行先を入れ替える()
         Dim f As データ構造移行.frmデータ構造移行 = form_on_testdbs()
-        exec(S2, "CREATE TABLE [mig_line] ([order_no] INT, [line_no] INT, [qty] FLOAT, PRIMARY KEY ([order_no], [line_no]))", "INSERT INTO [mig_line] VALUES (5, 5, 1)")
+        exec(S2, "CREATE TABLE [mig_line] ([order_no] INT, [line_no] INT, [qty] FLOAT, PRIMARY KEY ([order_no], [line_no]))", "INSERT INTO [mig_line] VALUES (5, 5, 1)",
+             "CREATE UNIQUE INDEX [UQ_mig_code] ON [mig_same] ([code])")
+        exec(S1, "INSERT INTO [mig_same] VALUES (3, 'a', 'dup')")
+        Dim log As String = IO.Path.Combine(gplib.gpbase.cur_path, gplib.gpbase.prog_name & ".log")
+        IO.File.Delete(log)
         click(f.btn_connect_B)
         click(f.rbtn_データ)
         Assert.Equal({"mig_line", "mig_same"}, checked_names(f.table_list_A))
@@ -107,6 +113,8 @@ Public Class MigrationTests
         Assert.Equal("", scalar(S2, "SELECT [note] FROM [mig_same] WHERE [id] = 1"))
         Assert.Equal("x", scalar(S2, "SELECT [note] FROM [mig_same] WHERE [id] = 2"))
         Assert.Equal(0L, scalar(S2, "SELECT COUNT(*) FROM [mig_same] WHERE [id] = 9"))
+        ' A row that B refuses is written to the error log.
+        Assert.Contains("Duplicate entry 'a'", IO.File.ReadAllText(log))
         ' The run marks the lists anew; once every mark is taken off by hand, 実行 is off.
         For Each item As ListViewItem In f.table_list_A.CheckedItems.Cast(Of ListViewItem)().ToList()
             item.Checked = False

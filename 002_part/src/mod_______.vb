@@ -564,9 +564,10 @@ Module modデータ構造移行
             non_unique = 0
             column_cnt2 = 0
             ' Index rows must arrive grouped by index name. The CREATE TABLE text is still open
-            ' when the first group starts; it is closed and run when a key group (I_NON_UNIQUE =
-            ' 0) ends, or before the first CREATE INDEX of a table without a key, so the key rows
-            ' must come first.
+            ' when the first group starts; it is closed and run when that group, a key group
+            ' (I_NON_UNIQUE = 0), ends, or before the first CREATE INDEX of a table without a key,
+            ' so the key rows must come first. A further unique group becomes a CREATE UNIQUE
+            ' INDEX.
             For column_cnt = 0 To m_indexlist_A.Count - 1
                 DB_index0 = m_indexlist_A(column_cnt)
                 If index_name <> DB_index0.I_INDEX_NAME Then
@@ -584,18 +585,18 @@ Module modデータ構造移行
                         End If
                     End If
 
-                    If DB_index0.I_NON_UNIQUE = 0 Then
+                    If DB_index0.I_NON_UNIQUE = 0 And column_cnt = 0 Then
                         sql += ","
                         sql = sql + "CONSTRAINT [" + m_tablename_A + "_PK] PRIMARY KEY ("
                     Else
-                        ' Each non-unique index becomes its own CREATE INDEX statement, replacing
-                        ' the text already run.
+                        ' Each other index becomes its own CREATE INDEX statement, replacing the
+                        ' text already run, and closes like a non-unique one.
                         If column_cnt = 0 Then Call dbexcute_B(sql + ")")
-                        sql = "CREATE INDEX [" + DB_index0.I_INDEX_NAME + "] ON " + m_tablename_A + " ("
+                        sql = "CREATE " + If(DB_index0.I_NON_UNIQUE = 0, "UNIQUE ", "") + "INDEX [" + DB_index0.I_INDEX_NAME + "] ON [" + m_tablename_A + "] ("
                     End If
 
                     index_name = DB_index0.I_INDEX_NAME
-                    non_unique = DB_index0.I_NON_UNIQUE
+                    non_unique = If(column_cnt = 0, DB_index0.I_NON_UNIQUE, 1)
                     column_cnt2 = 0
 
                 End If
@@ -735,10 +736,12 @@ Module modデータ構造移行
                         dbcmd.Parameters.AddWithValue("p" + column_cnt2.ToString(), column_value)
                     Next
 
-                    ' A failing row is skipped and the copy goes on with the next row.
+                    ' A failing row is written to the error log and skipped, and the copy goes on
+                    ' with the next row.
                     Try
                         dbcmd.ExecuteNonQuery()
                     Catch ex As Exception
+                        error_log(ex.GetBaseException.Message & ";SQL=" & sql_insert)
                     End Try
                     dbcmd.Dispose()
 
