@@ -179,7 +179,7 @@ Partial Public Class frmデータ構造移行
             server_name_A.Enabled = True
             database_name_A.Enabled = True
         Else
-            DBbox_A.SelectedIndex = 0
+            DBbox_A.SelectedIndex = -1
             odbc_driver_A.Enabled = True
             DBsource_A.Enabled = True
             DBsource_A.AllowDrop = False
@@ -241,7 +241,7 @@ Partial Public Class frmデータ構造移行
             server_name_B.Enabled = True
             database_name_B.Enabled = True
         Else
-            DBbox_B.SelectedIndex = 0
+            DBbox_B.SelectedIndex = -1
             odbc_driver_B.Enabled = True
             DBsource_B.Enabled = True
             DBsource_B.AllowDrop = False
@@ -327,7 +327,7 @@ Partial Public Class frmデータ構造移行
             database_A.Text = "M"
         ElseIf DBbox_A.SelectedIndex = 4 Then
             database_A.Text = "P"
-        ElseIf DBbox_A.SelectedIndex = 0 Then
+        ElseIf DBbox_A.SelectedIndex = -1 Then
             database_A.Text = ""
         End If
         m_DB_A.database = database_A.Text

@@ -142,7 +142,7 @@ Partial Public Class frmデータ構造移行
     End Sub
 
     Private Sub DBbox_B_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DBbox_B.SelectedIndexChanged
-        ' A SelectedIndex of -1 matches no branch, so database_B keeps its previous text.
+        ' A SelectedIndex of -1 (no kind chosen) blanks database_B.
         If DBbox_B.SelectedIndex = 0 Then
             database_B.Text = "A"
         ElseIf DBbox_B.SelectedIndex = 1 Then
@@ -153,7 +153,7 @@ Partial Public Class frmデータ構造移行
             database_B.Text = "M"
         ElseIf DBbox_B.SelectedIndex = 4 Then
             database_B.Text = "P"
-        ElseIf DBbox_B.SelectedIndex = 0 Then
+        ElseIf DBbox_B.SelectedIndex = -1 Then
             database_B.Text = ""
         End If
         ' Setting Text in code does not raise Validating, so the model and connection string are

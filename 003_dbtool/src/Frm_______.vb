@@ -225,7 +225,7 @@ Public Class Frmデータ構造参照
             server_name.Enabled = True
             database_name.Enabled = True
         Else
-            DBbox.SelectedIndex = 0
+            DBbox.SelectedIndex = -1
             odbc_driver.Enabled = True
             DBsource.Enabled = True
             DBsource.AllowDrop = False
@@ -320,7 +320,7 @@ Public Class Frmデータ構造参照
             database.Text = "M"
         ElseIf DBbox.SelectedIndex = 4 Then
             database.Text = "P"
-        ElseIf DBbox.SelectedIndex = 0 Then
+        ElseIf DBbox.SelectedIndex = -1 Then
             database.Text = ""
         End If
         m_DB.database = database.Text

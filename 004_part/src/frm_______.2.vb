@@ -61,7 +61,7 @@ Partial Public Class Frmデータ構造比較
             server_name_A.Enabled = True
             database_name_A.Enabled = True
         Else
-            DBbox_A.SelectedIndex = 0
+            DBbox_A.SelectedIndex = -1
             odbc_driver_A.Enabled = True
             DBsource_A.Enabled = True
             DBsource_A.AllowDrop = False
@@ -122,7 +122,7 @@ Partial Public Class Frmデータ構造比較
             server_name_B.Enabled = True
             database_name_B.Enabled = True
         Else
-            DBbox_B.SelectedIndex = 0
+            DBbox_B.SelectedIndex = -1
             odbc_driver_B.Enabled = True
             DBsource_B.Enabled = True
             DBsource_B.AllowDrop = False
@@ -192,7 +192,7 @@ Partial Public Class Frmデータ構造比較
     End Sub
     Private Sub DBbox_A_SelectedIndexChanged(sender As Object, e As EventArgs) _
                              Handles DBbox_A.SelectedIndexChanged
-        ' A SelectedIndex of -1 matches no branch, so database_A.Text keeps its current value.
+        ' A SelectedIndex of -1 (no kind chosen) blanks database_A.Text.
         If DBbox_A.SelectedIndex = 0 Then
             database_A.Text = "A"
         ElseIf DBbox_A.SelectedIndex = 1 Then
@@ -203,7 +203,7 @@ Partial Public Class Frmデータ構造比較
             database_A.Text = "M"
         ElseIf DBbox_A.SelectedIndex = 4 Then
             database_A.Text = "P"
-        ElseIf DBbox_A.SelectedIndex = 0 Then
+        ElseIf DBbox_A.SelectedIndex = -1 Then
             database_A.Text = ""
         End If
         ' Unlike Validating, this path always rebuilds and redisplays, even when the code did not
@@ -796,7 +796,7 @@ Partial Public Class Frmデータ構造比較
     End Sub
 
     ''' <summary>
-    ''' Same mapping as DBbox_A. A SelectedIndex of -1 leaves database_B.Text unchanged.
+    ''' Same mapping as DBbox_A. A SelectedIndex of -1 blanks database_B.Text.
     ''' </summary>
     Private Sub DBbox_B_SelectedIndexChanged(sender As Object, e As EventArgs) _
                          Handles DBbox_B.SelectedIndexChanged
@@ -810,7 +810,7 @@ Partial Public Class Frmデータ構造比較
             database_B.Text = "M"
         ElseIf DBbox_B.SelectedIndex = 4 Then
             database_B.Text = "P"
-        ElseIf DBbox_B.SelectedIndex = 0 Then
+        ElseIf DBbox_B.SelectedIndex = -1 Then
             database_B.Text = ""
         End If
         ' This path always rebuilds and redisplays, even when the code did not change.
