@@ -171,9 +171,11 @@ Public Class MigrationTests
         Assert.Equal(New Byte() {0}, default_value(5))
         Assert.Equal(DBNull.Value, default_value(0))
         Dim f As データ構造移行.frmデータ構造移行 = form_on_testdbs()
+        ' A column of both the key and a unique index is ordered by once.
+        exec(S1, "CREATE UNIQUE INDEX [UQ_mig_line] ON [mig_line] ([line_no], [qty])")
         m_tablename_A = "mig_line"
         set_table_def_A()
-        Assert.Equal(" ORDER BY [order_no],[line_no]", set_orderby_A("mig_line"))
+        Assert.Equal(" ORDER BY [order_no],[line_no],[qty]", set_orderby_A("mig_line"))
         m_tablename_B = "mig_diff"
         set_table_def_B()
         Assert.Equal(" ORDER BY [id]", set_orderby_B("mig_diff"))

@@ -186,7 +186,8 @@ Module Modデータ構造参照
         '特定
         If m_indexlist.Count > 0 Then
             For i1 = 0 To m_indexlist.Count - 1
-                If m_indexlist(i1).I_NON_UNIQUE = 0 Then
+                ' A column of several unique entries is taken once, at its first entry.
+                If m_indexlist(i1).I_NON_UNIQUE = 0 And Array.IndexOf(pklist, m_indexlist(i1).I_COLUMN_NAME) < 0 Then
                     i4 = i4 + 1
                     pklist(i4 - 1) = m_indexlist(i1).I_COLUMN_NAME
                 End If
@@ -1471,7 +1472,8 @@ Module Modデータ構造参照
         cnt = 0
         For i1 = 0 To m_indexlist.Count - 1
             i2 = m_indexlist(i1)
-            If i2.I_NON_UNIQUE = 0 Then
+            ' A column of several unique entries is written once, at its first entry.
+            If i2.I_NON_UNIQUE = 0 And m_indexlist.FindIndex(Function(x) x.I_NON_UNIQUE = 0 And x.I_COLUMN_NAME = i2.I_COLUMN_NAME) = i1 Then
                 If sepchar = False Then
                     SQL = SQL + " ORDER BY "
                 End If

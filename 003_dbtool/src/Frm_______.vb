@@ -1217,8 +1217,9 @@ Public Class Frmデータ構造参照
                 wk_index = m_indexlist(i)
                 ' Ordering uses every column of every index entry with I_NON_UNIQUE = 0, in
                 ' m_indexlist order. For example, unique entries on ID then CODE give " ORDER BY
-                ' [ID],[CODE]". With no such entries there is no ORDER BY.
-                If wk_index.I_NON_UNIQUE = 0 Then
+                ' [ID],[CODE]", and a column of several such entries is written once. With no
+                ' such entries there is no ORDER BY.
+                If wk_index.I_NON_UNIQUE = 0 And m_indexlist.FindIndex(Function(x) x.I_NON_UNIQUE = 0 And x.I_COLUMN_NAME = wk_index.I_COLUMN_NAME) = i Then
                     If orderby_set = False Then
                         retsql = retsql + " ORDER BY "
                     End If

@@ -684,6 +684,7 @@ Partial Public Class Frmデータ構造比較
         End If
         myreader = DBread(m_dbcn_A, sqlstr, False)  ' OdbcDataReader オブジェクトを取得
         If (myreader Is Nothing = True) Then
+            m_dbcn_A.Close()
             Exit Sub
         End If
         With data_list_A.Columns
@@ -741,7 +742,8 @@ Partial Public Class Frmデータ構造比較
             j = 0
             For i = 0 To m_indexlist_A.Count - 1
                 myindex = m_indexlist_A(i)
-                If myindex.I_NON_UNIQUE = 0 Then        ' 0=一意である(unique)ことを示す
+                ' A column of several unique entries is written once, at its first entry.
+                If myindex.I_NON_UNIQUE = 0 And m_indexlist_A.FindIndex(Function(x) x.I_NON_UNIQUE = 0 And x.I_COLUMN_NAME = myindex.I_COLUMN_NAME) = i Then        ' 0=一意である(unique)ことを示す
                     If s_chk = False Then
                         retstr &= " ORDER BY "
                     End If
