@@ -180,6 +180,8 @@ Public Class DblibTests
                      "sql = sql & " & q & ",CONSTRAINT [t_PK] PRIMARY KEY ([id]))" & q & vbCrLf & vbCrLf &
                      "sql = " & q & "CREATE INDEX [IDX_name] On t ([name])" & q & vbCrLf & vbCrLf,
                      get_SQLCREATE("S", "t", columns, indexes))
+        ' A column of the key and of another unique index stands once in the key.
+        Assert.Contains("PRIMARY KEY ([id],[name]))", get_SQLCREATE("S", "t", columns, New List(Of DB_index) From {idx("PK", "id", 0), idx("UQ", "id", 0), idx("UQ", "name", 0)}))
         ' Without a key the column list is closed by a line of its own, before any CREATE INDEX.
         Dim one As List(Of DB_column) = columns.Take(2).ToList()
         Dim table As String = "sql = " & q & "CREATE TABLE [t] (" & q & vbCrLf & "sql = sql & " & q & "[id] int" & q & vbCrLf & "sql = sql & " & q & ")" & q & vbCrLf

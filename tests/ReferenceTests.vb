@@ -103,17 +103,20 @@ Public Class ReferenceTests
                                  "sql = sql & "",[ref_line].[shipped]""", "sql = sql & "",[ref_line].[note]""", "sql = sql & "",[ref_line].[qty]""",
                                  "sql = sql & "" FROM [ref_line]""", "sql = sql & "" WHERE [ref_line].[order_no] = "" & oneline.order_no.ToString",
                                  "sql = sql & "" AND [ref_line].[line_no] = "" & oneline.line_no.ToString", ""), f.SQLSELECT.Text)
-        ' The CREATE text of a table without an index and of one with only a non-unique index
-        ' recreates the table, without a first column of a type that kind S lacks.
-        exec(S1, "CREATE TABLE [ref_memo] ([y] YEAR, [id] INT, [memo] TEXT)", "CREATE TABLE [ref_note] ([id] INT, [note] VARCHAR(10))", "CREATE INDEX [IDX_n] ON [ref_note] ([note])")
+        ' The CREATE text of a table without an index, of one with only a non-unique index and of
+        ' one whose unique index shares the key's column recreates the table, without a first
+        ' column of a type that kind S lacks.
+        exec(S1, "CREATE TABLE [ref_memo] ([y] YEAR, [id] INT, [memo] TEXT)", "CREATE TABLE [ref_note] ([id] INT, [note] VARCHAR(10))", "CREATE INDEX [IDX_n] ON [ref_note] ([note])",
+             "CREATE TABLE [ref_uq] ([id] INT PRIMARY KEY, [code] VARCHAR(5), UNIQUE KEY [UQ_ref] ([id], [code]))")
         click(f.btn_connect)
-        For Each table As String In {"ref_memo", "ref_note"}
+        For Each table As String In {"ref_memo", "ref_note", "ref_uq"}
             select_table(f.table_list, table)
             exec(S1, "DROP TABLE [" & table & "]")
             exec(S1, vb_sql(f.SQLCREATE.Text))
         Next
         Assert.Equal("note,IDX_note;", key_columns(S1, "ref_note"))
         Assert.Equal("id int(11);memo text;", column_types(S1, "ref_memo"))
+        Assert.Equal("code,PRIMARY;id,PRIMARY;", key_columns(S1, "ref_uq"))
     End Sub
 
     <Fact>

@@ -1916,11 +1916,14 @@ Public Class dbbase
                         ret_text &= ","
                         ret_text &= "CONSTRAINT [" & tablename & "_PK] PRIMARY KEY ("
                     End If
-                    If ix > 0 Then
-                        ret_text &= ","
+                    ' A column of several unique entries stands once in the key.
+                    If index_list.FindIndex(Function(x) x.I_NON_UNIQUE = 0 And x.I_COLUMN_NAME = wk_index.I_COLUMN_NAME) = i Then
+                        If ix > 0 Then
+                            ret_text &= ","
+                        End If
+                        ret_text &= "[" & wk_index.I_COLUMN_NAME & "]"
+                        ix += 1
                     End If
-                    ret_text &= "[" & wk_index.I_COLUMN_NAME & "]"
-                    ix += 1
                 Else
                     ' The first non-unique entry closes the key list and the table with "))",
                     ' or a table without a key with a sql = sql & ")" line, before any CREATE

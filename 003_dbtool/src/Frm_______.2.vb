@@ -1110,11 +1110,14 @@ Module Modデータ構造参照
                         updstr = updstr + ","
                         updstr = updstr + "CONSTRAINT [" + m_tablename + "_PK] PRIMARY KEY ("
                     End If
-                    If pk_columncnt > 0 Then
-                        updstr = updstr + ","
+                    ' A column of several unique entries stands once in the key.
+                    If m_indexlist.FindIndex(Function(x) x.I_NON_UNIQUE = 0 And x.I_COLUMN_NAME = index.I_COLUMN_NAME) = i1 Then
+                        If pk_columncnt > 0 Then
+                            updstr = updstr + ","
+                        End If
+                        updstr = updstr + "[" + index.I_COLUMN_NAME + "]"
+                        pk_columncnt = pk_columncnt + 1
                     End If
-                    updstr = updstr + "[" + index.I_COLUMN_NAME + "]"
-                    pk_columncnt = pk_columncnt + 1
                 Else
                     If pk_constraints_end_flag = False Then
                         If pk_constraints_flag = True Then
