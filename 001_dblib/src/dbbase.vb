@@ -1359,6 +1359,14 @@ Public Class dbbase
 
 
     ''' <summary>
+    ''' True when entry i of indexlist is unique (I_NON_UNIQUE = 0) and the first unique entry of its
+    ''' column, so that a column of several unique indexes is taken once.
+    ''' </summary>
+    Public Shared Function first_unique_column(ByVal indexlist As List(Of DB_index), ByVal i As Integer) As Boolean
+        Return indexlist(i).I_NON_UNIQUE = 0 And indexlist.FindIndex(Function(x) x.I_NON_UNIQUE = 0 And x.I_COLUMN_NAME = indexlist(i).I_COLUMN_NAME) = i
+    End Function
+
+    ''' <summary>
     ''' Exact, case-sensitive match. Returns the first index, or -1 when the name is absent or the
     ''' list is empty.
     ''' </summary>
@@ -1917,7 +1925,7 @@ Public Class dbbase
                         ret_text &= "CONSTRAINT [" & tablename & "_PK] PRIMARY KEY ("
                     End If
                     ' A column of several unique entries stands once in the key.
-                    If index_list.FindIndex(Function(x) x.I_NON_UNIQUE = 0 And x.I_COLUMN_NAME = wk_index.I_COLUMN_NAME) = i Then
+                    If first_unique_column(index_list, i) Then
                         If ix > 0 Then
                             ret_text &= ","
                         End If
@@ -2020,7 +2028,7 @@ Public Class dbbase
                         '文字列値取得
                         values = rst.GetValue(i).ToString
                         If columntype = "System.String" And Not rst.IsDBNull(i) Then
-                            values = Chr(34) & values.Replace(Chr(34), Chr(34) & Chr(34)) & Chr(34)
+                            values = Chr(34) & gplib.gpbase.cnvcsvtext(values) & Chr(34)
                         End If
                         'カンマ区切りへ追加
                         lines &= values

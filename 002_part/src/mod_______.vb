@@ -333,7 +333,7 @@ Module modデータ構造移行
             For index_cnt = 0 To m_indexlist_A.Count - 1
                 DB_index0 = m_indexlist_A(index_cnt)
                 ' A column of several unique rows is written once, at its first row.
-                If DB_index0.I_NON_UNIQUE = 0 And m_indexlist_A.FindIndex(Function(x) x.I_NON_UNIQUE = 0 And x.I_COLUMN_NAME = DB_index0.I_COLUMN_NAME) = index_cnt Then
+                If first_unique_column(m_indexlist_A, index_cnt) Then
                     If Not pk_firstsw Then
                         set_orderby_A = set_orderby_A + " ORDER BY "
                     End If
@@ -383,7 +383,7 @@ Module modデータ構造移行
             column_cnt = 0
             For index_cnt = 0 To m_indexlist_B.Count - 1
                 DB_index0 = m_indexlist_B(index_cnt)
-                If DB_index0.I_NON_UNIQUE = 0 And m_indexlist_B.FindIndex(Function(x) x.I_NON_UNIQUE = 0 And x.I_COLUMN_NAME = DB_index0.I_COLUMN_NAME) = index_cnt Then
+                If first_unique_column(m_indexlist_B, index_cnt) Then
                     If Not pk_firstsw Then
                         set_orderby_B = set_orderby_B + " ORDER BY "
                     End If

@@ -187,7 +187,7 @@ Module Modデータ構造参照
         If m_indexlist.Count > 0 Then
             For i1 = 0 To m_indexlist.Count - 1
                 ' A column of several unique entries is taken once, at its first entry.
-                If m_indexlist(i1).I_NON_UNIQUE = 0 And Array.IndexOf(pklist, m_indexlist(i1).I_COLUMN_NAME) < 0 Then
+                If first_unique_column(m_indexlist, i1) Then
                     i4 = i4 + 1
                     pklist(i4 - 1) = m_indexlist(i1).I_COLUMN_NAME
                 End If
@@ -1111,7 +1111,7 @@ Module Modデータ構造参照
                         updstr = updstr + "CONSTRAINT [" + m_tablename + "_PK] PRIMARY KEY ("
                     End If
                     ' A column of several unique entries stands once in the key.
-                    If m_indexlist.FindIndex(Function(x) x.I_NON_UNIQUE = 0 And x.I_COLUMN_NAME = index.I_COLUMN_NAME) = i1 Then
+                    If first_unique_column(m_indexlist, i1) Then
                         If pk_columncnt > 0 Then
                             updstr = updstr + ","
                         End If
@@ -1476,7 +1476,7 @@ Module Modデータ構造参照
         For i1 = 0 To m_indexlist.Count - 1
             i2 = m_indexlist(i1)
             ' A column of several unique entries is written once, at its first entry.
-            If i2.I_NON_UNIQUE = 0 And m_indexlist.FindIndex(Function(x) x.I_NON_UNIQUE = 0 And x.I_COLUMN_NAME = i2.I_COLUMN_NAME) = i1 Then
+            If first_unique_column(m_indexlist, i1) Then
                 If sepchar = False Then
                     SQL = SQL + " ORDER BY "
                 End If

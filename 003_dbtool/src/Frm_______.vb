@@ -1219,7 +1219,7 @@ Public Class Frmデータ構造参照
                 ' m_indexlist order. For example, unique entries on ID then CODE give " ORDER BY
                 ' [ID],[CODE]", and a column of several such entries is written once. With no
                 ' such entries there is no ORDER BY.
-                If wk_index.I_NON_UNIQUE = 0 And m_indexlist.FindIndex(Function(x) x.I_NON_UNIQUE = 0 And x.I_COLUMN_NAME = wk_index.I_COLUMN_NAME) = i Then
+                If first_unique_column(m_indexlist, i) Then
                     If orderby_set = False Then
                         retsql = retsql + " ORDER BY "
                     End If

@@ -451,7 +451,7 @@ Partial Public Class Frmデータ構造比較
             For idx = 0 To m_indexlist_B.Count - 1
                 ind = m_indexlist_B(idx)
                 ' A column of several unique entries is written once, at its first entry.
-                If ind.I_NON_UNIQUE = 0 And m_indexlist_B.FindIndex(Function(x) x.I_NON_UNIQUE = 0 And x.I_COLUMN_NAME = ind.I_COLUMN_NAME) = idx Then
+                If dblib.dbbase.first_unique_column(m_indexlist_B, idx) Then
                     If flg_orderby = False Then
                         order_by_str = order_by_str & " ORDER BY "
                     End If
