@@ -1,4 +1,0 @@
-Partial Class frmデータ構造移行
-    Inherits System.Windows.Forms.Form
-
-End Class
