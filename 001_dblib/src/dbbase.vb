@@ -1417,16 +1417,15 @@ Public Class dbbase
 
         Dim add_index As Integer = -1
         Dim i, j As Integer
-        Dim column_add_sw As Boolean
-        Dim column_alter_sw As Boolean
-        Dim column_sw As Boolean = True
+        Dim column_found_sw As Boolean
+        Dim column_same_sw As Boolean
         Dim R_wk_type As New DBd_type
         Dim l_wk_type As New DBd_type
         ' If either list is empty, no statement is produced and the result is an empty string.
         If R_columnlist.Count > 0 And L_columnlist.Count > 0 Then
             For i = 0 To R_columnlist.Count - 1
-                column_add_sw = False
-                column_alter_sw = False
+                column_found_sw = False
+                column_same_sw = False
                 ' Each side's type is resolved with its own database code, so R and L may use
                 ' different dialects.
                 R_wk_type = get_DB_データ型(R_database, R_columnlist(i).C_TYPE_NAME)
@@ -1435,7 +1434,7 @@ Public Class dbbase
                     If R_columnlist(i).C_COLUMN_NAME = L_columnlist(j).C_COLUMN_NAME Then
                         ' Set on a name match even if no ALTER follows. This keeps a matched
                         ' column out of the ADD statement.
-                        column_add_sw = True
+                        column_found_sw = True
                         l_wk_type = get_DB_データ型(L_database, L_columnlist(j).C_TYPE_NAME)
                         'タイプクラスが同じ時
                         If R_wk_type.type_class = l_wk_type.type_class Then
@@ -1446,34 +1445,34 @@ Public Class dbbase
                                 ' ALTER.
                                 If R_wk_type.size_spec = 1 Then '桁数とサイズ
                                     If R_columnlist(i).C_COLUMN_SIZE = L_columnlist(j).C_COLUMN_SIZE And R_columnlist(i).C_DECIMAL_DIGITS = L_columnlist(j).C_DECIMAL_DIGITS Then
-                                        column_alter_sw = True
+                                        column_same_sw = True
                                     Else
-                                        column_alter_sw = False
+                                        column_same_sw = False
                                     End If
                                 Else
-                                    column_alter_sw = True
+                                    column_same_sw = True
                                 End If
-                            ElseIf R_wk_type.type_class = 4 Or R_wk_type.type_class = 5 Then
+                            ElseIf R_wk_type.type_class = 4 Or R_wk_type.type_class = typetype.バイナリデータ Then
                                 ' Sized string and binary types need exactly the same size here.
                                 ' column_compare_chk is looser and accepts a larger L size.
                                 If R_wk_type.size_spec = 1 Then '桁数とサイズ
                                     If R_columnlist(i).C_COLUMN_SIZE = L_columnlist(j).C_COLUMN_SIZE Then
-                                        column_alter_sw = True
+                                        column_same_sw = True
                                     Else
-                                        column_alter_sw = False
+                                        column_same_sw = False
                                     End If
                                 Else
-                                    column_alter_sw = True
+                                    column_same_sw = True
                                 End If
                             End If
                         Else
                             ' When the classes differ, Exit For skips the ALTER step. Because
-                            ' column_add_sw is already True, such a column gets neither ADD nor
+                            ' column_found_sw is already True, such a column gets neither ADD nor
                             ' ALTER.
-                            column_alter_sw = False
+                            column_same_sw = False
                             Exit For
                         End If
-                        If column_alter_sw = False Then
+                        If column_same_sw = False Then
                             ' Each changed column gets a statement of its own, as ALTER COLUMN
                             ' takes one column.
                             sql_alter &= "ALTER TABLE [" & L_tablename & "] ALTER COLUMN" & vbCrLf
@@ -1497,7 +1496,7 @@ Public Class dbbase
                         Exit For
                     End If
                 Next
-                If column_add_sw = False Then
+                If column_found_sw = False Then
                     add_index += 1
                     If add_index = 0 Then
                         sql_add = "ALTER TABLE [" & L_tablename & "] ADD" & vbCrLf
@@ -1550,8 +1549,6 @@ Public Class dbbase
         Dim ret_sw As Boolean
         Dim key_sw As Boolean = True
         Dim i, j As Integer
-        Dim R_wk_type As New DBd_type
-        Dim l_wk_type As New DBd_type
         If R_indexlist.Count > 0 And L_indexlist.Count > 0 Then
             For i = 0 To R_indexlist.Count - 1
                 ' Only unique entries are checked. Non-unique R entries are passed over.
@@ -1611,7 +1608,7 @@ Public Class dbbase
                                 Else
                                     chk_sw_2 = True
                                 End If
-                            ElseIf R_wk_type.type_class = 4 Or R_wk_type.type_class = 5 Then
+                            ElseIf R_wk_type.type_class = 4 Or R_wk_type.type_class = typetype.バイナリデータ Then
                                 If R_wk_type.size_spec = 1 Then '桁数とサイズ
                                     ' A sized string or binary column passes when the L size is at
                                     ' least as large. For example, R varchar(20) fits L
@@ -1690,7 +1687,7 @@ Public Class dbbase
                                 Else
                                     chk_sw_2 = True
                                 End If
-                            ElseIf R_wk_type.type_class = 4 Or R_wk_type.type_class = 5 Then
+                            ElseIf R_wk_type.type_class = 4 Or R_wk_type.type_class = typetype.バイナリデータ Then
                                 If R_wk_type.size_spec = 1 Then '桁数とサイズ
                                     If R_columnlist(i).C_COLUMN_SIZE = L_columnlist(j).C_COLUMN_SIZE Then
                                         chk_sw_2 = True
@@ -1980,17 +1977,12 @@ Public Class dbbase
         Dim sr As System.IO.StreamWriter
         ' Encoding.Default is the system ANSI code page under .NET Framework, not UTF-8.
         Dim enc As System.Text.Encoding = System.Text.Encoding.Default
-        Dim filename As String
-        Dim filepath As String
-
         Dim i As Integer
         Dim lines As String
         Dim columnname As String
         Dim columntype As String
         Dim values As String
         '------------------------------------------------------
-        filename = System.IO.Path.GetFileName(fullpathfilename)
-        filepath = System.IO.Path.GetDirectoryName(fullpathfilename)
 
         ' 戻り値初期化
         db_outtext = False

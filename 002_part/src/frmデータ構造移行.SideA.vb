@@ -262,7 +262,7 @@ Partial Public Class frmデータ構造移行
         ' This opens the manual with the program Windows associates with .odt. A missing file or
         ' association makes Process.Start throw.
         Dim path As String = man_path & "\" & prog_name & ".odt"
-        Dim pro As Process = Process.Start(path)
+        Process.Start(path)
     End Sub
 
     ''' <summary>

@@ -89,10 +89,10 @@ Partial Public Class frmデータ構造移行
                             Else
                                 ' Values whose looked-up type has type_class 5 are not converted
                                 ' to text; the cell shows 表示不可 instead.
-                                If D.type_class = 5 Then
+                                If D.type_class = typetype.バイナリデータ Then
                                     buf = "表示不可"
                                 Else
-                                    buf = CStr(dr.GetValue(C).ToString)
+                                    buf = dr.GetValue(C).ToString
                                 End If
                             End If
                             ' Field C goes into subitem C+1 because subitem 0 is the row number.
@@ -575,10 +575,10 @@ Partial Public Class frmデータ構造移行
                             If IsDBNull(dr.GetValue(C)) Then
                                 buf = "Null"
                             Else
-                                If D.type_class = 5 Then
+                                If D.type_class = typetype.バイナリデータ Then
                                     buf = "表示不可"
                                 Else
-                                    buf = CStr(dr.GetValue(C).ToString)
+                                    buf = dr.GetValue(C).ToString
                                 End If
                             End If
                             newitem.SubItems.Add(buf)

@@ -20,7 +20,6 @@ Partial Public Class frmデータ構造移行
     End Sub
 
     Private Sub frmデータ構造移行_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
-        Dim sts As Boolean
         Dim nextstep As Boolean = False
         ' The fields sit inside split containers; the innermost ActiveControl is the focused field.
         Dim active As Control = Me.ActiveControl
@@ -47,7 +46,7 @@ Partial Public Class frmデータ構造移行
         If nextstep = True Then
             ' Moves forward through tab stops, including controls inside containers. There is no
             ' wrap, so Enter on the last field leaves focus where it is.
-            sts = SelectNextControl(active, True, True, True, False)
+            SelectNextControl(active, True, True, True, False)
         End If
     End Sub
 

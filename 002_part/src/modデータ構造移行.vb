@@ -769,7 +769,7 @@ Module modデータ構造移行
             Return False
         ElseIf d_type.type_class = 3 Or d_type.type_class = 4 Then
             Return ""
-        ElseIf d_type.type_class = 5 Then
+        ElseIf d_type.type_class = typetype.バイナリデータ Then
             Return New Byte() {0}
         End If
         Return DBNull.Value

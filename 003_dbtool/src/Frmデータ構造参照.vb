@@ -32,7 +32,6 @@ Public Class Frmデータ構造参照
     ''' </summary>
     Private Sub Frmデータ構造参照_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         Dim moveflg As Boolean = False
-        Dim ret As Boolean
         '
         If e.KeyCode = Keys.Enter Then
             If TypeOf Me.ActiveControl Is TextBox Then
@@ -51,7 +50,7 @@ Public Class Frmデータ構造参照
         End If
         If moveflg Then
             ' wrap=False means Enter on the last tab stop leaves focus where it is.
-            ret = Me.SelectNextControl(Me.ActiveControl, True, True, True, False)
+            Me.SelectNextControl(Me.ActiveControl, True, True, True, False)
         End If
     End Sub
 
@@ -244,10 +243,9 @@ Public Class Frmデータ構造参照
 
     Private Sub btn_manual_Click(sender As Object, e As EventArgs) Handles btn_manual.Click
         Dim manfylname As String
-        Dim starttest As Process
         '
         manfylname = man_path + "\" + prog_name + ".odt"
-        starttest = Process.Start(manfylname)
+        Process.Start(manfylname)
         '
     End Sub
 
@@ -644,7 +642,6 @@ Public Class Frmデータ構造参照
         '
         If kakuninans = DialogResult.Yes Then
             Dim sqlstr As String
-            Dim datadeleteflg As Boolean
             Dim msgwindow As New msgwaiting
             '
             msgwindow.lab_processing.Text = prog_name + " データ削除中！"
@@ -660,7 +657,7 @@ Public Class Frmデータ構造参照
                         ' This DELETE has no WHERE, so it empties the table. The stored line count
                         ' is refreshed right after.
                         sqlstr = "DELETE FROM [" + m_tablelist(i).T_TABLE_NAME + "]"
-                        datadeleteflg = DBexcute(m_dbcn, sqlstr)
+                        DBexcute(m_dbcn, sqlstr)
                         set_tablelist_linecount(m_dbcn, m_tablelist, m_tablelist(i).T_TABLE_NAME)
                     End If
                     ' Close runs whether or not DBopen succeeded.
@@ -714,7 +711,6 @@ Public Class Frmデータ構造参照
         If kakuninans = DialogResult.Yes Then
             Dim msgwindow As New msgwaiting
             Dim sqlstr As String
-            Dim datadeleteflg As Boolean
             '
             msgwindow.lab_processing.Text = prog_name + " テーブル削除中！"
             msgwindow.Show()
@@ -727,7 +723,7 @@ Public Class Frmデータ構造参照
                         ' Dropped tables vanish from the list only through reset_dispall, which
                         ' re-reads the table list from the database.
                         sqlstr = "DROP TABLE [" + m_tablelist(i).T_TABLE_NAME + "]"
-                        datadeleteflg = DBexcute(m_dbcn, sqlstr)
+                        DBexcute(m_dbcn, sqlstr)
                     End If
                     m_dbcn.Close()
                 End If

@@ -234,7 +234,7 @@ Module Modデータ構造参照
                                     SQL = SQL + "''"
                                 ElseIf DBd_type.type_class = 4 Then     '文字
                                     SQL = SQL + "''"
-                                ElseIf DBd_type.type_class = 5 Then     'バイナリ
+                                ElseIf DBd_type.type_class = typetype.バイナリデータ Then     'バイナリ
                                     SQL = SQL + "0x00"
                                 End If
                                 updateflg = True
@@ -613,7 +613,7 @@ Module Modデータ構造参照
                     updstr = updstr + "Cdate(reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + "))"
                 ElseIf DTYPE.type_class = 4 Then
                     updstr = updstr + "Cstr(reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + "))"
-                ElseIf DTYPE.type_class = 5 Then
+                ElseIf DTYPE.type_class = typetype.バイナリデータ Then
                     updstr = updstr + "reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + ")"
                 Else
                     updstr = updstr + "reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + ")"
@@ -664,7 +664,7 @@ Module Modデータ構造参照
                         updstr = updstr + "Cdate(reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + "))"
                     ElseIf DTYPE.type_class = 4 Then
                         updstr = updstr + "Cstr(reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + "))"
-                    ElseIf DTYPE.type_class = 5 Then
+                    ElseIf DTYPE.type_class = typetype.バイナリデータ Then
                         updstr = updstr + "reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + ")"
                     Else
                         updstr = updstr + "reader(" + ControlChars.Quote + column.C_COLUMN_NAME + ControlChars.Quote + ")"
@@ -780,7 +780,7 @@ Module Modデータ構造参照
                 ElseIf DTYPE.type_class = 4 Then
                     updstr = updstr + "'" + ControlChars.Quote + " & oneline."
                     updstr = updstr + column.C_COLUMN_NAME + " & " + ControlChars.Quote + "'" + ControlChars.Quote
-                ElseIf DTYPE.type_class = 5 Then
+                ElseIf DTYPE.type_class = typetype.バイナリデータ Then
                     updstr = updstr + "'" + ControlChars.Quote + " & oneline."
                     updstr = updstr + column.C_COLUMN_NAME + " & " + ControlChars.Quote + "'" + ControlChars.Quote
                 Else
@@ -884,7 +884,7 @@ Module Modデータ構造参照
                 ElseIf DTYPE.type_class = 4 Then
                     updstr = updstr + "'" + ControlChars.Quote + " & oneline."
                     updstr = updstr + column.C_COLUMN_NAME + " & " + ControlChars.Quote + "'" + ControlChars.Quote
-                ElseIf DTYPE.type_class = 5 Then
+                ElseIf DTYPE.type_class = typetype.バイナリデータ Then
                     updstr = updstr + "'" + ControlChars.Quote + " & oneline."
                     updstr = updstr + column.C_COLUMN_NAME + " & " + ControlChars.Quote + "'" + ControlChars.Quote
                 Else
@@ -922,7 +922,7 @@ Module Modデータ構造参照
                         ElseIf DTYPE.type_class = 4 Then
                             updstr = updstr + "'" + ControlChars.Quote + " & primarykey."
                             updstr = updstr + column.C_COLUMN_NAME + " & " + ControlChars.Quote + "'" + ControlChars.Quote
-                        ElseIf DTYPE.type_class = 5 Then
+                        ElseIf DTYPE.type_class = typetype.バイナリデータ Then
                             updstr = updstr + "'" + ControlChars.Quote + " & primarykey."
                             updstr = updstr + column.C_COLUMN_NAME + " & " + ControlChars.Quote + "'" + ControlChars.Quote
                         Else
@@ -1034,7 +1034,7 @@ Module Modデータ構造参照
                         ElseIf DTYPE.type_class = 4 Then
                             updstr = updstr + "'" + ControlChars.Quote + " & primarykey."
                             updstr = updstr + column.C_COLUMN_NAME + " & " + ControlChars.Quote + "'" + ControlChars.Quote
-                        ElseIf DTYPE.type_class = 5 Then
+                        ElseIf DTYPE.type_class = typetype.バイナリデータ Then
                             updstr = updstr + "'" + ControlChars.Quote + " & primarykey."
                             updstr = updstr + column.C_COLUMN_NAME + " & " + ControlChars.Quote + "'" + ControlChars.Quote
                         Else
@@ -1226,7 +1226,7 @@ Module Modデータ構造参照
                         Else
                             updstr = updstr + " & " + ControlChars.Quote + "'" + ControlChars.Quote
                         End If
-                    ElseIf DBd_type.type_class = 5 Then
+                    ElseIf DBd_type.type_class = typetype.バイナリデータ Then
                         updstr = updstr + ControlChars.Quote + " & "
                         updstr = updstr + "oneline." + column.C_COLUMN_NAME
                         updstr = updstr + ".ToString"
@@ -1284,7 +1284,7 @@ Module Modデータ構造参照
                         updstr = updstr + "'" + ControlChars.Quote + " & "
                         updstr = updstr + "oneline." + column.C_COLUMN_NAME
                         updstr = updstr + " & " + ControlChars.Quote + "'" + ControlChars.Quote
-                    ElseIf DBd_type.type_class = 5 Then
+                    ElseIf DBd_type.type_class = typetype.バイナリデータ Then
                         updstr = updstr + ControlChars.Quote + " & "
                         updstr = updstr + ControlChars.Quote + ControlChars.Quote + " & "
                         updstr = updstr + "oneline." + column.C_COLUMN_NAME
@@ -1332,7 +1332,7 @@ Module Modデータ構造参照
                             updstr = updstr + "'" + ControlChars.Quote + " & "
                             updstr = updstr + "oneline." + column.C_COLUMN_NAME
                             updstr = updstr + " & " + ControlChars.Quote + "'" + ControlChars.Quote
-                        ElseIf DBd_type.type_class = 5 Then
+                        ElseIf DBd_type.type_class = typetype.バイナリデータ Then
                             updstr = updstr + ControlChars.Quote + " & "
                             updstr = updstr + ControlChars.Quote + ControlChars.Quote + " & "
                             updstr = updstr + "oneline." + column.C_COLUMN_NAME
@@ -1417,7 +1417,7 @@ Module Modデータ構造参照
                             updstr = updstr + "'" + ControlChars.Quote + " & "
                             updstr = updstr + "oneline." + column.C_COLUMN_NAME
                             updstr = updstr + " & " + ControlChars.Quote + "'" + ControlChars.Quote
-                        ElseIf DBd_type.type_class = 5 Then
+                        ElseIf DBd_type.type_class = typetype.バイナリデータ Then
                             updstr = updstr + ControlChars.Quote + " & "
                             updstr = updstr + ControlChars.Quote + ControlChars.Quote + " & "
                             updstr = updstr + "oneline." + column.C_COLUMN_NAME
@@ -1518,7 +1518,7 @@ Module Modデータ構造参照
                                 outstr = outstr + ControlChars.Quote + dbreader.GetValue(i1).ToString + ControlChars.Quote
                             ElseIf DBd_type.type_class = 4 Then   '文字
                                 outstr = outstr + ControlChars.Quote + cnvcsvtext(dbreader.GetValue(i1).ToString) + ControlChars.Quote
-                            ElseIf DBd_type.type_class = 5 AndAlso TypeOf dbreader.GetValue(i1) Is Byte() Then   '16進法
+                            ElseIf DBd_type.type_class = typetype.バイナリデータ AndAlso TypeOf dbreader.GetValue(i1) Is Byte() Then   '16進法
                                 outstr = outstr + "0x" + BitConverter.ToString(CType(dbreader.GetValue(i1), Byte())).Replace("-", "")
                             Else
                                 outstr = outstr + dbreader.GetValue(i1).ToString
@@ -1530,7 +1530,7 @@ Module Modデータ構造参照
                                 outstr = outstr + "FALSE"
                             ElseIf DBd_type.type_class = 3 Or DBd_type.type_class = 4 Then    '日付と文字列
                                 outstr = outstr + ControlChars.Quote + ControlChars.Quote
-                            ElseIf DBd_type.type_class = 5 Then '16進法
+                            ElseIf DBd_type.type_class = typetype.バイナリデータ Then '16進法
                                 outstr = outstr + "0x00"
                             End If
                         End If
@@ -1646,7 +1646,7 @@ Module Modデータ構造参照
                     '文字列は配列値を
                     For i4 = 0 To currentRow.Length - 1
                         If itemname(i4) = pklist(i3) Then
-                            If framework_type.type_class = 5 Then
+                            If framework_type.type_class = typetype.バイナリデータ Then
                                 SQL_where = SQL_where + ""
                             End If
                             SQL_where = SQL_where + csv_sqlvalue(itemvalue(i4), framework_type.type_class)
@@ -1664,7 +1664,6 @@ Module Modデータ構造参照
                 End If
                 dbreader = dblib.dbbase.DBoneread(m_dbcn, SQL_where, False)
                 If (dbreader Is Nothing) = False Then
-                    Dim updateflg As Boolean
                     If dbreader.Read = True Then
                         SQL_where = "UPDATE [" + m_tablename + "] SET"
                         written_cnt = 0
@@ -1731,7 +1730,7 @@ Module Modデータ構造参照
                                 DB_type = dblib.dbbase.get_DB_データ型(m_DB.database, dbcolumn.C_TYPE_NAME)
                                 framework_type = dblib.dbbase.get_data_type(DB_type.Framework型)
                                 If Not (framework_type.type_class = 3 Or framework_type.type_class = 4) Then
-                                    If framework_type.type_class = 5 Then
+                                    If framework_type.type_class = typetype.バイナリデータ Then
                                         updsql = updsql + ""
                                     End If
                                 Else
@@ -1747,7 +1746,7 @@ Module Modデータ構造参照
                     End If
                     dbreader.Close()
                     dbreader = Nothing
-                    updateflg = dblib.dbbase.DBexcute(m_dbcn, SQL_where, False)
+                    dblib.dbbase.DBexcute(m_dbcn, SQL_where, False)
                 End If
                 m_dbcn.Close()
             End If
@@ -1783,7 +1782,6 @@ Module Modデータ構造参照
     Sub tabledatadelete()
 
         Dim SQL_where As String
-        Dim dbflg As Boolean
 
         SQL_where = "DELETE FROM [" + m_tablename + "]"
         If m_data.SQLWHERE <> "" Then
@@ -1792,7 +1790,7 @@ Module Modデータ構造参照
         If dblib.dbbase.DBopen(m_dbcn, m_DB.connectstr, False, "") = False Then
             MsgBox("データベースに接続出来ないため処理できません")
         Else
-            dbflg = dblib.dbbase.DBexcute(m_dbcn, SQL_where, False)
+            dblib.dbbase.DBexcute(m_dbcn, SQL_where, False)
             m_dbcn.Close()
         End If
 

@@ -144,7 +144,7 @@ Partial Public Class Frmデータ構造比較
         ' Opens the manual through the .odt file association. Process.Start raises an exception
         ' when the file or the association is missing.
         filename = man_path & "\" & prog_name & ".odt"
-        Dim prc = System.Diagnostics.Process.Start(filename)
+        System.Diagnostics.Process.Start(filename)
     End Sub
     Private Sub main_tab_Selected(ByVal sender As Object, ByVal e As TabControlEventArgs) _
                               Handles main_tab.Selected

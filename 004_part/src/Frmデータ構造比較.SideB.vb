@@ -409,7 +409,7 @@ Partial Public Class Frmデータ構造比較
                         Else
                             ' Values whose type_class is 5 are never converted to text. The
                             ' placeholder is shown instead.
-                            If dbdtp.type_class = 5 Then
+                            If dbdtp.type_class = dblib.dbbase.typetype.バイナリデータ Then
                                 disp_data = "表示不可"
                             Else
                                 disp_data = dr.GetValue(fidx).ToString

@@ -36,7 +36,6 @@ Partial Public Class Frmデータ構造比較
     Private Sub Frmデータ構造比較_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' This handler only sees keys meant for child controls because the Shown handler sets
         ' KeyPreview to True.
-        Dim select_ret As Boolean
         Dim move_flg As Boolean = False
         ' The fields sit inside split containers; the innermost ActiveControl is the focused field.
         Dim active As Control = Me.ActiveControl
@@ -64,7 +63,7 @@ Partial Public Class Frmデータ構造比較
         If move_flg Then
             ' Arguments are forward, tab stops only, nested containers included, and no wrap. At
             ' the last tab stop, focus stays where it is.
-            select_ret = Me.SelectNextControl(active, True, True, True, False)
+            Me.SelectNextControl(active, True, True, True, False)
         End If
     End Sub
     'リサイズ処理
