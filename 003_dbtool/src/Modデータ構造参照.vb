@@ -171,7 +171,7 @@ Module Modデータ構造参照
         Dim i1, i3 As Integer
         Dim column As dblib.dbbase.DB_column
         Dim DBd_type As dblib.dbbase.DBd_type
-        Dim i4 As Integer
+        Dim pk_cnt As Integer
         Dim linecnt As Integer
         Dim linecounts As Integer
         Dim updsqllist() As String
@@ -182,22 +182,22 @@ Module Modデータ構造参照
         Dim itemlist(m_indexlist.Count - 1) As String
         linecounts = CInt(m_tablelist(dblib.dbbase.get_table_index(m_tablelist, tablename)).T_linecounts)
         ReDim updsqllist(linecounts)
-        i4 = 0
+        pk_cnt = 0
         '特定
         If m_indexlist.Count > 0 Then
             For i1 = 0 To m_indexlist.Count - 1
                 ' A column of several unique entries is taken once, at its first entry.
                 If first_unique_column(m_indexlist, i1) Then
-                    i4 = i4 + 1
-                    pklist(i4 - 1) = m_indexlist(i1).I_COLUMN_NAME
+                    pk_cnt = pk_cnt + 1
+                    pklist(pk_cnt - 1) = m_indexlist(i1).I_COLUMN_NAME
                 End If
             Next
         End If
         If DBopen(m_dbcn, m_DB.connectstr, False, "") = True Then
-            If i4 > 0 Then
+            If pk_cnt > 0 Then
                 linecnt = 0
                 SQL = "SELECT * FROM [" + m_tablename + "] ORDER BY"
-                For i3 = 0 To i4 - 1
+                For i3 = 0 To pk_cnt - 1
                     If i3 = 0 Then
                         SQL = SQL + " "
                     Else
@@ -212,7 +212,7 @@ Module Modデータ構造参照
                         updateflg = False
                         For i1 = 0 To dbreader.FieldCount - 1
                             '取得値がNull設定時にはレコード自体のUPDATE
-                            For i3 = 0 To i4 - 1
+                            For i3 = 0 To pk_cnt - 1
                                 If dbreader.GetName(i1) = pklist(i3) Then
                                     itemlist(i3) = dbreader.GetValue(i1).ToString.Replace("'", "''")
                                 End If
@@ -241,7 +241,7 @@ Module Modデータ構造参照
                             End If
                         Next
                         If updateflg = True Then
-                            For i3 = 0 To i4 - 1
+                            For i3 = 0 To pk_cnt - 1
                                 If i3 = 0 Then
                                     SQL = SQL + " WHERE "
                                 Else
@@ -265,7 +265,7 @@ Module Modデータ構造参照
                 End If
                 If linecnt > 0 Then
                     For i1 = 0 To linecnt - 1
-                        updateflg = DBexcute(m_dbcn, updsqllist(i1), False)
+                        DBexcute(m_dbcn, updsqllist(i1), False)
                     Next
                 End If
             End If
@@ -1437,7 +1437,7 @@ Module Modデータ構造参照
     Sub csvtextoutput()
 
         Dim SQL As String
-        Dim i2 As dblib.dbbase.DB_index
+        Dim index As dblib.dbbase.DB_index
         Dim column As dblib.dbbase.DB_column
         Dim DBd_type As dblib.dbbase.DBd_type
         Dim dbreader As OdbcDataReader
@@ -1474,7 +1474,7 @@ Module Modデータ構造参照
         sepchar = False
         cnt = 0
         For i1 = 0 To m_indexlist.Count - 1
-            i2 = m_indexlist(i1)
+            index = m_indexlist(i1)
             ' A column of several unique entries is written once, at its first entry.
             If first_unique_column(m_indexlist, i1) Then
                 If sepchar = False Then
@@ -1483,7 +1483,7 @@ Module Modデータ構造参照
                 If cnt > 0 Then
                     SQL = SQL + ","
                 End If
-                SQL = SQL + "[" + i2.I_COLUMN_NAME + "]"
+                SQL = SQL + "[" + index.I_COLUMN_NAME + "]"
                 cnt = cnt + 1
                 sepchar = True
             End If
@@ -1549,7 +1549,7 @@ Module Modデータ構造参照
     End Sub
 
     Sub csvtextinput()
-        Dim i2 As dblib.dbbase.DB_index
+        Dim index As dblib.dbbase.DB_index
         Dim pklist(m_indexlist.Count - 1) As String
         Dim cnt, i3, i4 As Integer
         Dim itemname(m_columnlist.Count + 1000) As String
@@ -1567,10 +1567,10 @@ Module Modデータ構造参照
         cnt = 0
         If m_indexlist.Count > 0 Then
             For i3 = 0 To m_indexlist.Count - 1
-                i2 = m_indexlist(i3)
-                If i2.I_NON_UNIQUE = 0 Then
+                index = m_indexlist(i3)
+                If index.I_NON_UNIQUE = 0 Then
                     cnt = cnt + 1
-                    pklist(cnt - 1) = i2.I_COLUMN_NAME
+                    pklist(cnt - 1) = index.I_COLUMN_NAME
                 End If
             Next
         End If

@@ -1,12 +1,6 @@
 Partial Public Class Frmデータ構造比較
     Inherits System.Windows.Forms.Form
 
-#Region " Windows フォーム デザイナで生成されたコード "
-
-
-#End Region
-
-
     Private Sub DBsource_B_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles DBsource_B.DragEnter
         ' A file drop is accepted only while database_B holds exactly "A". In every other case the
         ' effect keeps its default of None, so DragDrop never fires.
