@@ -743,7 +743,7 @@ Partial Public Class Frmデータ構造比較
             For i = 0 To m_indexlist_A.Count - 1
                 myindex = m_indexlist_A(i)
                 ' A column of several unique entries is written once, at its first entry.
-                If first_unique_column(m_indexlist_A, i) Then        ' 0=一意である(unique)ことを示す
+                If first_unique_column(m_indexlist_A, i) Then
                     If s_chk = False Then
                         retstr &= " ORDER BY "
                     End If
