@@ -164,7 +164,9 @@ Public Class DblibTests
                      get_SQLALter("S", "t", r, "S", "t", l))
         Dim m As New List(Of DB_column) From {col("id", "INT"), col("name", "VARCHAR", 50), col("price", "DECIMAL", 10, 2)}
         Assert.Equal("ALTER TABLE [t] ADD" & vbCrLf & " [note] VARCHAR(100)" & vbCrLf, get_SQLALter("S", "t", r, "M", "t", m))
-        Assert.Equal("", get_SQLALter("S", "t", r, "S", "t", r))
+        ' A date or bit column of the same class on both sides is alike.
+        Dim same As New List(Of DB_column)(r) From {col("stamp", "datetime"), col("flag", "bit")}
+        Assert.Equal("", get_SQLALter("S", "t", same, "S", "t", same))
     End Sub
 
     <Fact>

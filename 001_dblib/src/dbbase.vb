@@ -1464,6 +1464,10 @@ Public Class dbbase
                                 Else
                                     column_same_sw = True
                                 End If
+                            Else
+                                ' Classes other than 1, 4 and 5, such as date and boolean, are the
+                                ' same on a class match alone, as in column_compare_chk.
+                                column_same_sw = True
                             End If
                         Else
                             ' When the classes differ, Exit For skips the ALTER step. Because
